@@ -1,0 +1,54 @@
+Partial Class frmPruefschrittUebersicht
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents C1History As C1.Win.C1TrueDBGrid.C1TrueDBGrid
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbtnNeuesFinding As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnFindingDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AnzeigenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageListFindings As System.Windows.Forms.ImageList
+    Friend WithEvents SplitContainerResultat As System.Windows.Forms.SplitContainer
+    Friend WithEvents GrpBeschreibung As System.Windows.Forms.GroupBox
+    Friend WithEvents txtBeschreibungResultat As System.Windows.Forms.TextBox
+    Friend WithEvents GrpKurzbeschreibung As System.Windows.Forms.GroupBox
+    Friend WithEvents txtKurzbeschreibungResultat As System.Windows.Forms.TextBox
+    Friend WithEvents SplitContainerFindings As System.Windows.Forms.SplitContainer
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpDokumenteFindings As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents lblMassnahmeBeschreibung As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblMassnahmeBezeichnung As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtVerantwortungPlan As System.Windows.Forms.TextBox
+    Friend WithEvents lblVerantwortungPlan As System.Windows.Forms.Label
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents GrpVorgabe As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpDefinition As System.Windows.Forms.GroupBox
+    Friend WithEvents lblStruktur As System.Windows.Forms.Label
+    Friend WithEvents lblDefinitionBemerkung As System.Windows.Forms.Label
+    Friend WithEvents lblDefinitionBeschreibung As System.Windows.Forms.Label
+    Friend WithEvents lblDefinitionBezeichnung As System.Windows.Forms.Label
+    Friend WithEvents GrpDefinitionDokumente As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ZurückweisenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Node2 As DevComponents.AdvTree.Node
+    Friend WithEvents NodeConnector2 As DevComponents.AdvTree.NodeConnector
+    Friend WithEvents ElementStyle2 As DevComponents.DotNetBar.ElementStyle
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+End Class
