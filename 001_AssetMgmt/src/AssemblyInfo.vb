@@ -31,3 +31,4 @@ Imports System.Runtime.InteropServices
 'Die Dateiversion sollte IMMER mit der AssemblyVersion übereinstimmen, denn der Wert wird im Setup-Projekt verwendet
 <Assembly: AssemblyFileVersion("1.0.0.0")> 
 <Assembly: AssemblyVersion("1.0.0.0")> 
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>

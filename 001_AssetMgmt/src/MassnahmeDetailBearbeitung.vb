@@ -230,7 +230,7 @@ Public Class MassnahmeDetailBearbeitung
         DokumenteAllgemein.Doktype = 8
         DokumenteAllgemein.ThemaNr = Massnahmenr
         DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
-        DokumenteAllgemein.Refresh()
+        DokumenteAllgemein.Refresh_Dokumente()
 
     End Sub
     ''' <summary>

@@ -55,7 +55,7 @@ Public Class clsFinding
     ''' </summary>
     Function Get_Mutierer(ByVal nr As Integer) As String
         Try
-            Dim mitarbeiter As New clsMitarbeiter
+            Dim mitarbeiter As New clsMitarbeiterDaten
             Dim MitarbeiterdatenT As New DataTable
             mitarbeiter.cpMainConnectionProvider = conn
             mitarbeiter.iMitarbeiternr = nr

@@ -59,7 +59,7 @@ Public Class clsHistory
     Function Get_Data(ByVal Nr As Integer)
         cpMainConnectionProvider = conn
 
-        iPruefschrittNr = Nr
+        iPruefSchrittHistoryNr = Nr
         conn.OpenConnection()
 
         daten = SelectOne()
@@ -193,7 +193,7 @@ Public Class clsHistory
             Case 0
                 sBeschreibung = String1
             Case 1
-                Dim mit As New clsMitarbeiter
+                Dim mit As New clsMitarbeiterDaten
                 ' The string is converted to Integer for the call, so non-numeric text throws
                 ' here.
                 String1 = mit.Get_Mitarbeitername(String1)
@@ -201,7 +201,7 @@ Public Class clsHistory
                 mit.dispose()
                 sBeschreibung = "Assessment zugeteilt von " & String1 & " zu " & String2
             Case 2
-                Dim mit As New clsMitarbeiter
+                Dim mit As New clsMitarbeiterDaten
                 String1 = mit.Get_Mitarbeitername(String1)
                 sBeschreibung = "Assessment abgeschlossen von " & String1
         End Select

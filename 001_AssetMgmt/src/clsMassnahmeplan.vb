@@ -483,7 +483,7 @@ Public Class clsMassnahmeplan
 
                             clsDefinition_Massnahmeplan.daErstellt_am = New SqlTypes.SqlDateTime(Now)
                             clsDefinition_Massnahmeplan.daMutiert_am = New SqlTypes.SqlDateTime(Now)
-                            clsDefinition_Massnahmeplan.bAktiv = New SqlTypes.SqlBoolean(subnode.Tag)
+                            clsDefinition_Massnahmeplan.bAktiv = New SqlTypes.SqlBoolean(CBool(subnode.Tag))
                             clsDefinition_Massnahmeplan.iMutierer = New SqlTypes.SqlInt32(clsmitarbeiter.iMitarbeiternr.Value)
                             conn.OpenConnection()
 

@@ -2,7 +2,7 @@
 ''' Employee record with loading, saving and soft and hard delete, plus two lookup tables for the
 ''' forms that edit it.
 ''' </summary>
-Public Class clsMitarbeiter
+Public Class clsMitarbeiterDaten
     Inherits DB.clsMitarbeiter
 
     Public daten As DataTable = New DataTable

@@ -191,7 +191,7 @@ Public Class clsPruefschritt
                 conn.Open()
                 da.SelectCommand = sql
                 da.Fill(ds, "Datatable1")
-                Dim status As New AssetMgmt.Utils.clsStatus
+                Dim status As New clsStatus
 
                 ' Cleared first so the grid drops the previous binding before the new table is
                 ' attached.
@@ -256,7 +256,7 @@ Public Class clsPruefschritt
             conn.Open()
             da.SelectCommand = sql
             da.Fill(ds, "Datatable1")
-            Dim status As New AssetMgmt.Utils.clsStatus
+            Dim status As New clsStatus
 
             c1daten.DataSource = Nothing
             c1daten.DataSource = ds.Tables(0)
@@ -352,7 +352,7 @@ Public Class clsPruefschritt
                 conn.Open()
                 da.SelectCommand = sql
                 da.Fill(ds, "Datatable1")
-                Dim status As New AssetMgmt.Utils.clsStatus
+                Dim status As New clsStatus
 
                 c1daten.DataSource = Nothing
                 c1daten.DataSource = ds.Tables(0)

@@ -127,7 +127,6 @@ Public Class clsPruefschrittMassnahme
         tabelle.Dispose()
         iPruefschrittmassnahmeNr = NeueNr
         iPruefschrittfindingnr = 0
-        iPruefschrittfindingnr = NeueNr
         sKurzbeschreibung = ""
         sBeschreibung = ""
         bAktiv = True
@@ -145,7 +144,7 @@ Public Class clsPruefschrittMassnahme
         End Try
 
         Me.Neuer_Datensatz = True
-        Return Me.iPruefschrittfindingnr.Value
+        Return Me.iPruefschrittmassnahmeNr.Value
     End Function
 
     Public Function Get_Eintraege(ByRef c1daten As C1.Win.C1TrueDBGrid.C1TrueDBGrid, Key As Integer, images As ImageList)

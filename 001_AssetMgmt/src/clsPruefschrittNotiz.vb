@@ -46,11 +46,11 @@ Public Class clsPruefschrittNotiz
 
 
     ''' <summary>
-    ''' Sets only the step number before SelectOne. The note number is not set here.
+    ''' Loads the note with number Nr.
     ''' </summary>
     Public Function Get_Data(ByVal Nr As Integer)
         cpMainConnectionProvider = conn
-        iPruefschrittnr = Nr
+        iPruefschrittnotizNr = Nr
         conn.OpenConnection()
         daten = SelectOne()
         conn.CloseConnection(True)
@@ -137,9 +137,7 @@ Public Class clsPruefschrittNotiz
 
         Neuer_Datensatz = True
 
-        ' Returns the step number set above, not the new note number. Read iPruefschrittnotizNr
-        ' for that.
-        Return iPruefschrittnr.Value
+        Return iPruefschrittnotizNr.Value
     End Function
     ''' <summary>
     ''' Lists the notes of one step. Column titles come from the "Pruefschrittnotiz" entry.

@@ -96,7 +96,7 @@ Partial Public Class frmISI
                 ' -1 is used when no definition number can be read from the current row.
                 DokumenteDefinition.ThemaNr = -1
             End Try
-            Me.DokumenteDefinition.Refresh()
+            Me.DokumenteDefinition.Refresh_Dokumente()
             DokumenteDefinition.TempFilePath = clsapplication.sTmp_filepath
 
         Catch ex As Exception

@@ -74,7 +74,7 @@ Partial Public Class frmISI
         DokumenteAllgemein.Show_Toolbar = False
         DokumenteAllgemein.ConnectionString = Globals.sConnectionString
         DokumenteAllgemein.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
-        DokumenteAllgemein.Refresh()
+        DokumenteAllgemein.Refresh_Dokumente()
         DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
 
 
@@ -235,9 +235,9 @@ Partial Public Class frmISI
     Sub Refresh_Massnahmen()
         Try
             Me.DokumenteMassnahmen.Init()
-            ' The measures are keyed by the Pruefschrittresultatnr column of the current finding
+            ' The measures are keyed by the Pruefschrittfindingnr column of the current finding
             ' row, so they follow the finding selection.
-            Pruefschrttmassnahme.Get_Eintraege(Me.C1Massnahmen, C1Findings.Columns("Pruefschrittresultatnr").Value, Me.ImageListFindings)
+            Pruefschrttmassnahme.Get_Eintraege(Me.C1Massnahmen, C1Findings.Columns("Pruefschrittfindingnr").Value, Me.ImageListFindings)
         Catch
         End Try
 

@@ -359,6 +359,12 @@ Public Class frmMain
         frm.Show()
     End Sub
 
+    Private Sub FINMADefinitionenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FINMADefinitionenToolStripMenuItem.Click
+        Dim frm As New frmPruefplan
+        frm.MdiParent = Me
+        frm.Show()
+    End Sub
+
     Private Sub ErinnerungsmailsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ErinnerungsmailsToolStripMenuItem.Click
         Dim frm As New frmMailInfo
         frm.MdiParent = Me

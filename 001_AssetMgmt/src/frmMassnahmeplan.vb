@@ -320,7 +320,7 @@ skipadd:
             ' Documents are looked up by this document type together with the measure's
             ' massnahmeplannr.
             Me.DokumenteAllgemein.ThemaNr = Me.C1Daten.Columns("massnahmeplannr").Value
-            Me.DokumenteAllgemein.Refresh()
+            Me.DokumenteAllgemein.Refresh_Dokumente()
             Me.DokumenteAllgemein.TempFilePath = AssetMgmt.Globals.clsapplication.sTmp_filepath.Value
 
         Catch ex As Exception

@@ -256,7 +256,7 @@ Public Class frmMassnahmeplanDetail
         Me.DokumenteAllgemein.ThemaNr = Me.massnahmeplannr
         Me.DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
 
-        Me.DokumenteAllgemein.Refresh()
+        Me.DokumenteAllgemein.Refresh_Dokumente()
 
 
         Me.cbboxPrioritaet.DataSource = Me.massnahmeplan.Prioritaet

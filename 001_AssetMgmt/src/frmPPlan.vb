@@ -265,7 +265,7 @@ Public Class frmPPlan
             ' lists the selected plan's documents.
             DokumenteAllgemein.Doktype = 3
             DokumenteAllgemein.ThemaNr = CType(C1Daten.Columns("PruefplanNr").Value, Integer)
-            DokumenteAllgemein.Refresh()
+            DokumenteAllgemein.Refresh_Dokumente()
             DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
 
             cbKeinMail.Checked = If(C1Daten.Columns("Kein_Mailversand").Value = True, True, False)

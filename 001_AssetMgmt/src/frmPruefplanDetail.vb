@@ -246,7 +246,7 @@ Public Class frmPruefplanDetail
         DokumenteAllgemein.Doktype = 3
         DokumenteAllgemein.ThemaNr = Me.Pruefplannr
         DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
-        DokumenteAllgemein.Refresh()
+        DokumenteAllgemein.Refresh_Dokumente()
 
         ' The lists are bound before get_data so that assigning SelectedValue finds a matching
         ' item.

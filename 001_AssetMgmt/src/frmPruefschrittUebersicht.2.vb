@@ -90,7 +90,7 @@ Partial Public Class frmPruefschrittUebersicht
         End Try
     End Sub
 
-    Private Sub TreeUebersicht_AfterNodeSelect(sender As Object, e As AdvTreeNodeEventArgs)
+    Private Sub TreeUebersicht_AfterNodeSelect(sender As Object, e As AdvTreeNodeEventArgs) Handles TreeUebersicht.AfterNodeSelect
         Try
             ' This filters the step grid to the status of the selected node. If no node is
             ' selected, the exception is swallowed and the filter stays as it was.
@@ -108,7 +108,7 @@ Partial Public Class frmPruefschrittUebersicht
 
     End Sub
 
-    Private Sub C1Daten_RowColChange(sender As Object, e As RowColChangeEventArgs)
+    Private Sub C1Daten_RowColChange(sender As Object, e As RowColChangeEventArgs) Handles C1Daten.RowColChange
         'Details aktualisieren
         If Treeclciked Then Exit Sub
         refresh_all_Details()
@@ -202,7 +202,7 @@ Partial Public Class frmPruefschrittUebersicht
             DokumenteMassnahmen.Init()
             ' Measures are loaded for the finding row positioned in Refresh_Findings, so that
             ' positioning must happen first.
-            Pruefschrttmassnahme.Get_Eintraege(C1Massnahmen, CInt(C1Findings.Columns("Pruefschrittresultatnr").Value), ImageListFindings)
+            Pruefschrttmassnahme.Get_Eintraege(C1Massnahmen, CInt(C1Findings.Columns("Pruefschrittfindingnr").Value), ImageListFindings)
             'Massnahmen in der Grid nach Findings aktualisieren
             Try
                 ' Same row matching as for findings, using the measure number of the current step
@@ -240,7 +240,6 @@ Partial Public Class frmPruefschrittUebersicht
 
             Dim dtset As New DataSet
             dtset.Tables.Add(dttable.Copy)
-            dtset.WriteXml("K:\gaga.xml")
             ' The first node is a fallback in case every node text ends in "(0)".
             TreeUebersicht.SelectedNode = TreeUebersicht.Nodes(0)
             ' With key 0, the loop keeps going, so the last status whose text does not end in
@@ -323,12 +322,12 @@ Partial Public Class frmPruefschrittUebersicht
     End Sub
 
 
-    Private Sub TSBtnQuit_Click(sender As Object, e As EventArgs)
+    Private Sub TSBtnQuit_Click(sender As Object, e As EventArgs) Handles TSBtnQuit.Click
         Me.Close()
 
     End Sub
 
-    Private Sub WeiterleitenToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub WeiterleitenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles WeiterleitenToolStripMenuItem.Click
         Try
             Dim frm As New frmWeitergabe(CInt(C1Daten.Columns("Pruefschrittnr").Value))
 
@@ -371,11 +370,11 @@ Partial Public Class frmPruefschrittUebersicht
         End Try
     End Sub
 
-    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles tsbtnAktualisieren.Click
         Refresh_All()
     End Sub
 
-    Private Sub C1Notiz_RowColChange(sender As Object, e As RowColChangeEventArgs)
+    Private Sub C1Notiz_RowColChange(sender As Object, e As RowColChangeEventArgs) Handles C1Notiz.RowColChange
         txtnotiz.Text = ""
         Try
             txtnotiz.Text = C1Notiz.Columns("Notiz").Value
@@ -383,7 +382,7 @@ Partial Public Class frmPruefschrittUebersicht
         End Try
     End Sub
 
-    Private Sub BearbeitenToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BearbeitenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BearbeitenToolStripMenuItem.Click
         Dim frm As New PruefschrittDetailsBearbeitung
         frm.Pruefschrittnr = C1Daten.Columns("Pruefschrittnr").Value
         frm.MdiParent = Me.MdiParent
@@ -416,7 +415,7 @@ Partial Public Class frmPruefschrittUebersicht
         frm.Show()
     End Sub
 
-    Private Sub C1Daten_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub C1Daten_DoubleClick(sender As Object, e As EventArgs) Handles C1Daten.DoubleClick
         Try
             BearbeitenToolStripMenuItem_Click(sender, e)
         Catch ex As Exception
@@ -446,7 +445,7 @@ Partial Public Class frmPruefschrittUebersicht
         End Try
     End Sub
 
-    Private Sub ctxMenuPruefschritt_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub ctxMenuPruefschritt_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ctxMenuPruefschritt.Opening
 
         ' The context menu is hidden when the grid has no rows.
         If C1Daten.Splits(0).Rows.Count < 1 Then

@@ -27,7 +27,6 @@ Partial Public Class frmPruefschrittUebersicht
     ''' Shared by the handlers below; each action reloads it with Get_Data from the current grid row
     ''' before changing it, so Save_Data never writes a step loaded for an earlier row.
     ''' </summary>
-    Dim Pruefschritt As clsPruefschritt
     ''' <summary>
     ''' Closes the selected step: status, then history, then refresh. Nothing runs unless the user
     ''' answers Yes.
@@ -47,7 +46,7 @@ Partial Public Class frmPruefschrittUebersicht
             Refresh_All(0)
         End If
     End Sub
-    Private Sub C1Findings_RowColChange(sender As Object, e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs)
+    Private Sub C1Findings_RowColChange(sender As Object, e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs) Handles C1Findings.RowColChange
         Refresh_All_Findings()
     End Sub
     ''' <summary>
@@ -156,7 +155,7 @@ Partial Public Class frmPruefschrittUebersicht
     ''' <summary>
     ''' Cleared before reading so a DBNull cell leaves the box empty rather than stale.
     ''' </summary>
-    Private Sub C1Massnahmen_RowColChange(sender As Object, e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs)
+    Private Sub C1Massnahmen_RowColChange(sender As Object, e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs) Handles C1Massnahmen.RowColChange
         txtmassnahmebezeichnung.Text = ""
         txtMassnahmebeschreibung.Text = ""
         txtMassnahmeResultat.Text = ""
@@ -171,7 +170,7 @@ Partial Public Class frmPruefschrittUebersicht
     ''' These boxes are not cleared first. A failed read leaves the remaining fields showing the
     ''' previous requirement.
     ''' </summary>
-    Private Sub C1Vorgaben_RowColChange(sender As Object, e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs)
+    Private Sub C1Vorgaben_RowColChange(sender As Object, e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs) Handles C1Vorgaben.RowColChange
         Try
             txtStruktur.Text = C1Vorgaben.Columns("Struktur").Value
             txtDefinitionBezeichnung.Text = C1Vorgaben.Columns("Bezeichnung").Value
@@ -190,7 +189,7 @@ Partial Public Class frmPruefschrittUebersicht
             Catch
                 DokumenteDefinition.ThemaNr = -1
             End Try
-            DokumenteDefinition.Refresh()
+            DokumenteDefinition.Refresh_Dokumente()
             DokumenteDefinition.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
         Catch
         End Try
@@ -199,7 +198,7 @@ Partial Public Class frmPruefschrittUebersicht
     ''' Order: note, then history, then reassigning the step with status 2, then refresh. An
     ''' exception is only shown. Steps saved before it stay saved.
     ''' </summary>
-    Private Sub ZurückweisenToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ZurückweisenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ZurückweisenToolStripMenuItem.Click
         Try
             ' AlsEmpfaenger True makes the dialog preselect this Verantwortungnr and lock the
             ' combo box.
@@ -244,8 +243,7 @@ Partial Public Class frmPruefschrittUebersicht
     ''' <summary>
     ''' Set by the measures tree so the next overview node click rebuilds the overview tree once.
     ''' </summary>
-    Dim TreeMassnahmenUsed As Boolean
-    Private Sub TreeMassnahmen_AfterNodeSelect(sender As Object, e As DevComponents.AdvTree.AdvTreeNodeEventArgs)
+    Private Sub TreeMassnahmen_AfterNodeSelect(sender As Object, e As DevComponents.AdvTree.AdvTreeNodeEventArgs) Handles TreeMassnahmen.AfterNodeSelect
         TreeMassnahmenUsed = True
         ' Suppresses the refresh in C1Daten_Click while Get_Massnahmen_Data refills the grid. It
         ' must be reset before refresh_all_Details.
@@ -282,7 +280,7 @@ Partial Public Class frmPruefschrittUebersicht
 
 
     End Sub
-    Private Sub TreeMassnahmen_Click(sender As Object, e As EventArgs)
+    Private Sub TreeMassnahmen_Click(sender As Object, e As EventArgs) Handles TreeMassnahmen.Click
 
     End Sub
     Private Sub TreeUebersicht_NodeClick(ByVal sender As Object, ByVal e As DevComponents.AdvTree.TreeNodeMouseEventArgs) Handles TreeUebersicht.NodeClick
@@ -338,8 +336,7 @@ Partial Public Class frmPruefschrittUebersicht
 
 
     End Sub
-    Dim Treeclciked As Boolean
-    Private Sub tsbtnAssessmentAnzeigen_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnAssessmentAnzeigen_Click(sender As Object, e As EventArgs) Handles tsbtnAssessmentAnzeigen.Click
 
         tsbtnFindingBearbeiten_Click(sender, e)
     End Sub

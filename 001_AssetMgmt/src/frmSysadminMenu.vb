@@ -282,6 +282,7 @@ Public Class frmSysadminMenu
         Dim frmTbselect As New frmSysadminTableSelector
         Dim StrTablename As String
 
+        frmTbselect.ShowDialog()
         StrTablename = frmTbselect.tablename
 
         ' An empty name means no table was chosen, and the procedure is not called.
@@ -324,6 +325,38 @@ Public Class frmSysadminMenu
         If Me.Width > 300 Then
             Me.Width = 300
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Öffnet den Editor, den die Zeile des Knotens nennt: KeyFields = Editor[;Schlüsselfelder],
+    ''' Domaintable = Tabelle (beim frmVerbindungEditor "links,rechts,Verbindungstabelle"),
+    ''' ftop/fleft/fwidth/fheight = Lage und Grösse des Fensters. Ordner und neue Knoten (Tag 0) öffnen nichts.
+    ''' </summary>
+    Private Sub SysMenuTree_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If SysMenuTree.SelectedNode Is Nothing OrElse CInt(SysMenuTree.SelectedNode.Tag) = 0 Then Exit Sub
+        Dim fnkt As New db.clsSysadminfunktion
+        Dim frm As Form
+        fnkt.cpMainConnectionProvider = conn
+        fnkt.iSysadminfnktnr = CInt(SysMenuTree.SelectedNode.Tag)
+        conn.OpenConnection()
+        fnkt.SelectOne()
+        conn.CloseConnection(True)
+        Dim tbl() As String = fnkt.sDomaintable.ToString.Split(","c)
+
+        Select Case fnkt.sKeyFields.ToString.Split(";"c)(0).ToLower
+            Case "frmdomaineditor" : frm = New frmDomainEditor(tbl(0))
+            Case "frmdomaineditorexttables" : frm = New frmDomainEditorExtTables(tbl(0), sConnectionString)
+            Case "frmverbindungeditor" : frm = New frmVerbindungEditor(tbl(0), tbl(1), tbl(2), fnkt.iSysadminfnktnr.Value)
+            Case "frmtooltipeditor" : frm = New FrmToolTipEditor
+            Case "frmkategorie" : frm = New frmKategorie
+            Case Else : Exit Sub
+        End Select
+        frm.MdiParent = Me.MdiParent
+        If Not fnkt.iFwidth.IsNull AndAlso fnkt.iFwidth.Value > 0 Then
+            frm.StartPosition = FormStartPosition.Manual
+            frm.SetBounds(fnkt.iFleft.Value, fnkt.iFtop.Value, fnkt.iFwidth.Value, fnkt.iFheight.Value)
+        End If
+        frm.Show()
     End Sub
 
     Private Sub SysMenuTree_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles SysMenuTree.AfterSelect

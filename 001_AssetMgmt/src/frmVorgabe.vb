@@ -481,7 +481,7 @@ Public Class frmVorgabe
         DokumenteAllgemein.Mitarbeiternr = clsmitarbeiter.iMitarbeiternr.Value
         DokumenteAllgemein.Doktype = 1
         DokumenteAllgemein.ThemaNr = C1Daten.Columns("vorgabeid").Value
-        DokumenteAllgemein.Refresh()
+        DokumenteAllgemein.Refresh_Dokumente()
         DokumenteAllgemein.TempFilePath = clsapplication.sTmp_filepath.Value
 
         Refresh_C2Daten()
@@ -643,7 +643,7 @@ Public Class frmVorgabe
                 ' Falls back to -1 when reading the definition number throws.
                 DokumenteDefinition.ThemaNr = -1
             End Try
-            DokumenteDefinition.Refresh()
+            DokumenteDefinition.Refresh_Dokumente()
             DokumenteDefinition.TempFilePath = clsapplication.sTmp_filepath.Value
         Catch
         End Try

@@ -5,7 +5,7 @@ Public Class frmWeitergabe
 
     Dim Pruefschrittnr As Integer
     Dim clsNotiz As New clsPruefschrittNotiz
-    Dim Mitarbeiter As New clsMitarbeiter
+    Dim Mitarbeiter As New clsMitarbeiterDaten
     Dim Verantwortlich As Integer = 0
     Dim empfaenger As Integer
     Public Sub New(Pruefschrittnr As Integer)

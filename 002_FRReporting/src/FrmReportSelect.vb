@@ -804,7 +804,7 @@ Public Class FrmReportSelect
                     Dim op As String = op2(1)
                     'And/Or
                     Dim andor1 As String
-                    If i > 1 Then
+                    If i > 0 Then
                         Dim andor2 As String = andor.Split(";")(i - 1)
                         Dim andor3() As String = andor2.Split("~")
                         andor1 = andor3(1)

@@ -19,7 +19,7 @@ Public Class clsStammdaten
         oCommand.Parameters.Add("@Tabelle", SqlDbType.VarChar, 255)
         oCommand.Parameters.Add("@Orderby", SqlDbType.VarChar, 255)
         ' iMitarbeiternr must be set first, because reading Value of a null SqlInt32 throws.
-        oCommand.Parameters(0).Value = clsmitarbeiter.iMitarbeiternr.Value
+        oCommand.Parameters(0).Value = Globals.clsmitarbeiter.iMitarbeiternr.Value
         oCommand.Parameters(1).Value = Tabelle
         oCommand.Parameters(2).Value = orderby
         oCommand.CommandType = CommandType.StoredProcedure

@@ -225,7 +225,6 @@ Partial Public Class clsAuswertung
         Dim cmLoad As SqlCommand = New SqlCommand
         Dim dsTempTable As DataSet = New DataSet
         Dim daLoad As SqlDataAdapter = New SqlDataAdapter(cmLoad)
-        cmLoad.CommandText = sql
         Select Case UCase(sqltype)
             Case "SQL"
                 If sqlwhere <> "" Then
@@ -241,6 +240,7 @@ Partial Public Class clsAuswertung
                 cmLoad.Parameters.Add(New SqlParameter("@sqlwhere", SqlDbType.VarChar, 1024, ParameterDirection.Input, True, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, sqlwhere))
 
         End Select
+        cmLoad.CommandText = sql
         cmLoad.Connection = Globals.conn.scoDBConnection
         Try
             daLoad.Fill(dsTempTable)
@@ -337,6 +337,12 @@ Partial Public Class clsAuswertung
         Mitarbeiter_Auswerungsparameter.Delete()
         Globals.conn.CloseConnection(True)
         MitarbeiterAuswertungsparameter = Get_MAParameter(Auswertung.iAuswertungNr.Value)
+    End Function
+    ''' <summary>
+    ''' Verbindung zur TXP-Datenbank: hier dieselbe Datenbank wie die des Programms.
+    ''' </summary>
+    Private Function Get_TXP_Connection() As String
+        Return Globals.sConnectionString
     End Function
 End Class
 End Namespace

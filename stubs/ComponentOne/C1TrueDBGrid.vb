@@ -1,0 +1,736 @@
+' Stand-in for ComponentOne True DBGrid (C1.Win.C1TrueDBGrid), built on the WinForms DataGridView:
+' binding to a DataTable, a DataSet table or a DataView, the current row (Bookmark) and its column
+' values, RowColChange, the filter bar (FilterText, FilterChange), value items shown as images or
+' text, AfterColUpdate, cell and scroll tips, delimited export, layout files and a print preview.
+Imports System.IO
+
+Namespace C1.Win.C1TrueDBGrid
+
+    Public Class C1TrueDBGrid
+        Inherits DataGridView
+
+        Public Event RowColChange(sender As Object, e As RowColChangeEventArgs)
+        Public Event FilterChange As EventHandler
+        Public Event AfterColUpdate(sender As Object, e As ColEventArgs)
+        Public Event AfterInsert As EventHandler
+        Public Event FetchCellTips(sender As Object, e As FetchCellTipsEventArgs)
+        Public Event FetchScrollTips(sender As Object, e As FetchScrollTipsEventArgs)
+
+        Private m_Quelle As Object
+        Private m_Member As String = ""
+        Friend m_Sicht As DataView
+        Private m_Pos As Integer = -1
+        Private m_Spalte As Integer = -1
+        Private m_Intern, m_Synchron, m_FilterBar As Boolean
+        Private ReadOnly m_Spalten As New C1DataColumnCollection
+        Private ReadOnly m_Gewaehlt As New List(Of C1DataColumn)
+        Private ReadOnly m_Tip As New ToolTip
+
+        Public ReadOnly Property Splits As New SplitCollection(Me)
+        Public ReadOnly Property PrintInfo As New PrintInfo(Me)
+        Public ReadOnly Property PreviewInfo As New PreviewInfo
+        Public ReadOnly Property Images As New List(Of Image)
+        Public Property PropBag As String
+        Public Property GroupByCaption As String
+        Public Property AlternatingRows As Boolean
+        Public Property FetchRowStyles As Boolean
+        Public Property TabAction As TabActionEnum
+        Public Property VisualStyle As VisualStyle
+        Public Property CellTips As CellTipEnum
+        Public Property ScrollTips As Boolean
+
+        Public Sub New()
+            AutoGenerateColumns = False
+            AllowUserToAddRows = False
+            AllowUserToDeleteRows = False
+            ShowCellToolTips = False
+            EnableHeadersVisualStyles = False
+        End Sub
+
+        Public Shadows Property DataSource As Object
+            Get
+                Return m_Quelle
+            End Get
+            Set(value As Object)
+                m_Quelle = value
+                Binden(Sicht())
+            End Set
+        End Property
+
+        ' With a DataTable or DataView source the member is only kept.
+        Public Shadows Property DataMember As String
+            Get
+                Return m_Member
+            End Get
+            Set(value As String)
+                m_Member = If(value, "")
+                Dim v As DataView = Sicht()
+                If v Is Nothing OrElse m_Sicht Is Nothing OrElse v.Table IsNot m_Sicht.Table Then Binden(v)
+            End Set
+        End Property
+
+        Private Function Sicht() As DataView
+            If TypeOf m_Quelle Is DataView Then Return CType(m_Quelle, DataView)
+            If TypeOf m_Quelle Is DataTable Then Return New DataView(CType(m_Quelle, DataTable))
+            Dim ds As DataSet = TryCast(m_Quelle, DataSet)
+            If ds IsNot Nothing AndAlso ds.Tables.Contains(m_Member) Then Return New DataView(ds.Tables(m_Member))
+            Return Nothing
+        End Function
+
+        ' Builds one column per table column (filters and value items start empty) and moves to the
+        ' first row.
+        Private Sub Binden(v As DataView)
+            If v Is Nothing AndAlso m_Sicht Is Nothing Then Return
+            m_Intern = True
+            Try
+                MyBase.DataSource = Nothing
+                MyBase.Columns.Clear()
+                For Each c As C1DataColumn In m_Spalten
+                    If c.m_Box IsNot Nothing Then c.m_Box.Dispose()
+                Next
+                m_Spalten.Clear()
+                m_Gewaehlt.Clear()
+                m_Sicht = v
+                If v IsNot Nothing Then
+                    For Each dc As DataColumn In v.Table.Columns
+                        Dim gc As DataGridViewColumn = If(dc.DataType Is GetType(Boolean), New DataGridViewCheckBoxColumn, New DataGridViewTextBoxColumn)
+                        gc.Name = dc.ColumnName
+                        gc.DataPropertyName = dc.ColumnName
+                        gc.HeaderText = dc.ColumnName
+                        gc.SortMode = DataGridViewColumnSortMode.NotSortable
+                        MyBase.Columns.Add(gc)
+                        Dim c As New C1DataColumn(Me, dc, gc)
+                        If m_FilterBar Then
+                            c.m_Box = New TextBox With {.Tag = c}
+                            AddHandler c.m_Box.TextChanged, AddressOf FilterEingabe
+                            Controls.Add(c.m_Box)
+                        End If
+                        m_Spalten.Add(c)
+                    Next
+                    MyBase.DataSource = v
+                End If
+                m_Pos = If(v IsNot Nothing AndAlso v.Count > 0, 0, -1)
+                m_Spalte = -1
+            Finally
+                m_Intern = False
+            End Try
+            m_Synchron = MyBase.Rows.Count > 0
+            Invalidate()
+            If m_Pos = 0 Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs)
+        End Sub
+
+        Public Shadows ReadOnly Property Columns As C1DataColumnCollection
+            Get
+                Return m_Spalten
+            End Get
+        End Property
+
+        Friend ReadOnly Property Zeilen As Integer
+            Get
+                Return If(m_Sicht Is Nothing, 0, m_Sicht.Count)
+            End Get
+        End Property
+
+        ' Index of the current row among the displayed (filtered) rows; -1 without rows. Positions
+        ' outside the rows are ignored.
+        Public Property Bookmark As Integer
+            Get
+                Return If(Zeilen = 0, -1, Math.Min(m_Pos, Zeilen - 1))
+            End Get
+            Set(value As Integer)
+                If value < 0 OrElse value >= Zeilen OrElse value = m_Pos Then Return
+                m_Pos = value
+                Zeigen()
+                RaiseEvent RowColChange(Me, New RowColChangeEventArgs)
+            End Set
+        End Property
+
+        Friend Function Zeile() As DataRowView
+            If m_Pos < 0 OrElse m_Pos >= Zeilen Then Throw New InvalidOperationException("Keine aktuelle Zeile.")
+            Return m_Sicht(m_Pos)
+        End Function
+
+        Friend Sub Schreiben(sFeld As String, value As Object)
+            m_Intern = True
+            Try
+                Zeile()(sFeld) = If(value, DBNull.Value)
+            Finally
+                m_Intern = False
+            End Try
+        End Sub
+
+        ' Moves the DataGridView's current cell to the current row.
+        Private Sub Zeigen()
+            If m_Pos < 0 OrElse m_Pos >= MyBase.Rows.Count Then Return
+            Dim gc As DataGridViewColumn = If(CurrentCell IsNot Nothing, MyBase.Columns(CurrentCell.ColumnIndex), MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible))
+            If gc Is Nothing OrElse Not gc.Visible Then Return
+            m_Intern = True
+            Try
+                CurrentCell = MyBase.Rows(m_Pos).Cells(gc.Index)
+            Catch
+            Finally
+                m_Intern = False
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
+            MyBase.OnCurrentCellChanged(e)
+            If m_Intern OrElse CurrentCell Is Nothing OrElse CurrentCell.RowIndex >= Zeilen Then Return
+            Dim r As Integer = CurrentCell.RowIndex, c As Integer = CurrentCell.ColumnIndex
+            If Not m_Synchron Then
+                ' The DataGridView has just filled its rows (it binds late, once on a form): the
+                ' current row stays where it was.
+                m_Synchron = True
+                m_Spalte = c
+                If r <> m_Pos Then Zeigen()
+            ElseIf r <> m_Pos OrElse (c <> m_Spalte AndAlso m_Spalte <> -1) Then
+                m_Pos = r
+                m_Spalte = c
+                RaiseEvent RowColChange(Me, New RowColChangeEventArgs)
+            Else
+                m_Spalte = c
+            End If
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            If m_Intern OrElse e.RowIndex < 0 OrElse e.RowIndex >= Zeilen Then Return
+            m_Pos = e.RowIndex
+            RaiseEvent AfterColUpdate(Me, New ColEventArgs)
+        End Sub
+
+        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            MyBase.OnUserAddedRow(e)
+            RaiseEvent AfterInsert(Me, EventArgs.Empty)
+        End Sub
+
+        ' Row under the client y position, -1 for the header or empty space.
+        Public Function RowContaining(y As Integer) As Integer
+            Dim r As Integer = HitTest(5, y).RowIndex
+            Return If(r >= 0 AndAlso r < Zeilen, r, -1)
+        End Function
+
+        ' Rows selected with the row headers.
+        Public Shadows ReadOnly Property SelectedRows As SelectedRowCollection
+            Get
+                Dim s As New SelectedRowCollection
+                For Each r As DataGridViewRow In MyBase.SelectedRows
+                    If r.Index < Zeilen Then s.Add(r.Index)
+                Next
+                s.Sort()
+                Return s
+            End Get
+        End Property
+
+        ' Columns selected by clicking their headers (Ctrl adds more).
+        Public ReadOnly Property SelectedCols As List(Of C1DataColumn)
+            Get
+                Return New List(Of C1DataColumn)(m_Gewaehlt)
+            End Get
+        End Property
+
+        Protected Overrides Sub OnColumnHeaderMouseClick(e As DataGridViewCellMouseEventArgs)
+            MyBase.OnColumnHeaderMouseClick(e)
+            If e.Button <> MouseButtons.Left OrElse e.ColumnIndex < 0 Then Return
+            Dim c As C1DataColumn = m_Spalten(e.ColumnIndex)
+            Dim bNeu As Boolean = Not m_Gewaehlt.Contains(c)
+            If (ModifierKeys And Keys.Control) = 0 Then SpaltenAbwaehlen()
+            If bNeu Then m_Gewaehlt.Add(c) Else m_Gewaehlt.Remove(c)
+            c.m_Spalte.HeaderCell.Style.BackColor = If(bNeu, SystemColors.Highlight, Color.Empty)
+        End Sub
+
+        Protected Overrides Sub OnCellMouseDown(e As DataGridViewCellMouseEventArgs)
+            If e.RowIndex >= 0 AndAlso e.Button = MouseButtons.Left Then SpaltenAbwaehlen()
+            MyBase.OnCellMouseDown(e)
+        End Sub
+
+        Private Sub SpaltenAbwaehlen()
+            For Each c As C1DataColumn In m_Gewaehlt
+                c.m_Spalte.HeaderCell.Style.BackColor = Color.Empty
+            Next
+            m_Gewaehlt.Clear()
+        End Sub
+
+        Public Property AllowAddNew As Boolean
+            Get
+                Return AllowUserToAddRows
+            End Get
+            Set(value As Boolean)
+                AllowUserToAddRows = value
+            End Set
+        End Property
+
+        Public Property AllowDelete As Boolean
+            Get
+                Return AllowUserToDeleteRows
+            End Get
+            Set(value As Boolean)
+                AllowUserToDeleteRows = value
+            End Set
+        End Property
+
+        Public Property AllowUpdate As Boolean
+            Get
+                Return Not [ReadOnly]
+            End Get
+            Set(value As Boolean)
+                [ReadOnly] = Not value
+            End Set
+        End Property
+
+        ' The filter bar: a text box per column in the lower half of the column headers.
+        Public Property FilterBar As Boolean
+            Get
+                Return m_FilterBar
+            End Get
+            Set(value As Boolean)
+                m_FilterBar = value
+                Dim h As Integer = Font.Height + 8
+                ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+                ColumnHeadersHeight = If(value, 2 * h, h)
+                ColumnHeadersDefaultCellStyle.Padding = New Padding(0, 0, 0, If(value, h, 0))
+            End Set
+        End Property
+
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            For Each c As C1DataColumn In m_Spalten
+                If c.m_Box Is Nothing Then Continue For
+                Dim r As Rectangle = GetColumnDisplayRectangle(c.m_Spalte.Index, False)
+                Dim b As New Rectangle(r.X + 1, r.Y + ColumnHeadersHeight - c.m_Box.Height - 2, r.Width - 2, c.m_Box.Height)
+                If c.m_Box.Bounds <> b Then c.m_Box.Bounds = b
+                c.m_Box.Visible = r.Width > 2
+            Next
+        End Sub
+
+        Private Sub FilterEingabe(sender As Object, e As EventArgs)
+            If m_Intern Then Return
+            Dim tb As TextBox = CType(sender, TextBox)
+            CType(tb.Tag, C1DataColumn).m_Filter = tb.Text
+            FilterAnwenden()
+            RaiseEvent FilterChange(Me, EventArgs.Empty)
+        End Sub
+
+        ' Numbers in numeric columns match exactly, any other text matches the start of the cell
+        ' text, ignoring case. The first remaining row becomes the current one.
+        Friend Sub FilterAnwenden()
+            If m_Sicht Is Nothing Then Return
+            Dim teile As New List(Of String)
+            For Each c As C1DataColumn In m_Spalten
+                Dim s As String = c.m_Filter, sFeld As String = "[" & c.DataField.Replace("]", "\]") & "]"
+                If s = "" Then Continue For
+                Dim tc As TypeCode = Type.GetTypeCode(c.DataType)
+                If tc >= TypeCode.SByte AndAlso tc <= TypeCode.Decimal AndAlso IsNumeric(s) Then
+                    teile.Add(sFeld & " = " & CDec(s).ToString(Globalization.CultureInfo.InvariantCulture))
+                Else
+                    Dim m As String = ""
+                    For Each ch As Char In s
+                        m &= If("*%[]".Contains(ch), "[" & ch & "]", If(ch = "'"c, "''", ch.ToString()))
+                    Next
+                    teile.Add("CONVERT(" & sFeld & ", 'System.String') LIKE '" & m & "*'")
+                End If
+            Next
+            m_Intern = True
+            Try
+                m_Sicht.RowFilter = String.Join(" AND ", teile)
+            Finally
+                m_Intern = False
+            End Try
+            m_Pos = If(Zeilen > 0, 0, -1)
+            Zeigen()
+            If m_Pos = 0 Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs)
+        End Sub
+
+        Friend Sub FilterboxSetzen(c As C1DataColumn)
+            If c.m_Box Is Nothing Then Return
+            m_Intern = True
+            c.m_Box.Text = c.m_Filter
+            m_Intern = False
+        End Sub
+
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            If e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_Spalten.Count Then Return
+            Dim d As Object = m_Spalten(e.ColumnIndex).ValueItems.Anzeige(e.Value)
+            If d Is Nothing OrElse e.DesiredType IsNot GetType(String) Then Return
+            e.Value = If(TypeOf d Is Image, "", d.ToString())
+            e.FormattingApplied = True
+        End Sub
+
+        ' Value items with an image are drawn centred in the cell.
+        Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_Spalten.Count Then Return
+            Dim b As Image = TryCast(m_Spalten(e.ColumnIndex).ValueItems.Anzeige(e.Value), Image)
+            If b Is Nothing Then Return
+            e.PaintBackground(e.ClipBounds, (e.State And DataGridViewElementStates.Selected) <> 0)
+            e.Graphics.DrawImage(b, e.CellBounds.X + (e.CellBounds.Width - b.Width) \ 2, e.CellBounds.Y + (e.CellBounds.Height - b.Height) \ 2, b.Width, b.Height)
+            e.Handled = True
+        End Sub
+
+        Protected Overrides Sub OnCellMouseEnter(e As DataGridViewCellEventArgs)
+            MyBase.OnCellMouseEnter(e)
+            If CellTips = CellTipEnum.NoCellTips OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim a As New FetchCellTipsEventArgs With {.ColIndex = e.ColumnIndex, .CellTip = ""}
+            RaiseEvent FetchCellTips(Me, a)
+            m_Tip.SetToolTip(Me, a.CellTip)
+        End Sub
+
+        Protected Overrides Sub OnScroll(e As ScrollEventArgs)
+            MyBase.OnScroll(e)
+            If Not ScrollTips Then Return
+            Dim a As New FetchScrollTipsEventArgs With {.ColIndex = FirstDisplayedScrollingColumnIndex, .Row = FirstDisplayedScrollingRowIndex, .ScrollTip = ""}
+            a.ScrollBar = If(e.ScrollOrientation = ScrollOrientation.HorizontalScroll, ScrollBarEnum.Horizontal, ScrollBarEnum.Vertical)
+            RaiseEvent FetchScrollTips(Me, a)
+            If a.ScrollTip = "" Then Return
+            m_Tip.ForeColor = If(a.TipStyle.ForeColor.IsEmpty, SystemColors.InfoText, a.TipStyle.ForeColor)
+            Dim p As Point = PointToClient(Cursor.Position)
+            m_Tip.Show(a.ScrollTip, Me, p.X + 16, p.Y, 1000)
+        End Sub
+
+        ' Writes the displayed rows and visible columns as delimited text.
+        Public Sub ExportToDelimitedFile(sDatei As String, zeilen As RowSelectorEnum, sTrenner As String, sVor As String, sNach As String, bKopf As Boolean, sKodierung As String)
+            Dim sp As List(Of C1DataColumn) = m_Spalten.FindAll(Function(c) c.m_Spalte.Visible)
+            Using w As New StreamWriter(sDatei, False, System.Text.Encoding.GetEncoding(sKodierung))
+                If bKopf Then w.WriteLine(String.Join(sTrenner, sp.Select(Function(c) sVor & c.Caption & sNach)))
+                For i As Integer = 0 To Zeilen - 1
+                    Dim z As Integer = i
+                    w.WriteLine(String.Join(sTrenner, sp.Select(Function(c) sVor & c.CellText(z) & sNach)))
+                Next
+            End Using
+        End Sub
+
+        ' A layout file holds one line per column: name, caption, width, visible.
+        Public Sub SaveLayout(sDatei As String)
+            File.WriteAllLines(sDatei, m_Spalten.Select(Function(c) String.Join(vbTab, c.DataField, c.Caption, c.m_Spalte.Width, c.m_Spalte.Visible)))
+        End Sub
+
+        Public Sub LoadLayout(sDatei As String)
+            For Each s As String In File.ReadAllLines(sDatei)
+                Dim t As String() = s.Split(CChar(vbTab))
+                Dim c As C1DataColumn = m_Spalten.Find(Function(x) String.Equals(x.DataField, t(0), StringComparison.OrdinalIgnoreCase))
+                If c Is Nothing OrElse t.Length < 4 Then Continue For
+                c.Caption = t(1)
+                c.m_Spalte.Width = CInt(t(2))
+                c.m_Spalte.Visible = CBool(t(3))
+            Next
+        End Sub
+    End Class
+
+    Public Class C1DataColumnCollection
+        Inherits List(Of C1DataColumn)
+
+        ' By field name, ignoring case; an unknown name throws.
+        Default Public Overloads ReadOnly Property Item(sName As String) As C1DataColumn
+            Get
+                Return First(Function(c) String.Equals(c.DataField, sName, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+    End Class
+
+    Public Class C1DataColumn
+        Private ReadOnly m_Grid As C1TrueDBGrid
+        Private ReadOnly m_Feld As DataColumn
+        Friend ReadOnly m_Spalte As DataGridViewColumn
+        Friend m_Box As TextBox
+        Friend m_Filter As String = ""
+        Friend ReadOnly m_Anzeige As C1DisplayColumn
+
+        Public ReadOnly Property ValueItems As New ValueItems
+
+        Friend Sub New(grid As C1TrueDBGrid, feld As DataColumn, spalte As DataGridViewColumn)
+            m_Grid = grid
+            m_Feld = feld
+            m_Spalte = spalte
+            m_Anzeige = New C1DisplayColumn(grid, spalte)
+        End Sub
+
+        Public ReadOnly Property DataField As String
+            Get
+                Return m_Feld.ColumnName
+            End Get
+        End Property
+
+        Public ReadOnly Property DataType As Type
+            Get
+                Return m_Feld.DataType
+            End Get
+        End Property
+
+        Public Property Caption As String
+            Get
+                Return m_Spalte.HeaderText
+            End Get
+            Set(value As String)
+                m_Spalte.HeaderText = value
+            End Set
+        End Property
+
+        Public Property NumberFormat As String
+            Get
+                Return m_Spalte.DefaultCellStyle.Format
+            End Get
+            Set(value As String)
+                m_Spalte.DefaultCellStyle.Format = value
+            End Set
+        End Property
+
+        ' The cell of the current row (DBNull for NULL); throws without a current row.
+        Public Property Value As Object
+            Get
+                Return m_Grid.Zeile()(DataField)
+            End Get
+            Set(value As Object)
+                m_Grid.Schreiben(DataField, value)
+            End Set
+        End Property
+
+        Public Function CellValue(iZeile As Integer) As Object
+            Return m_Grid.m_Sicht(iZeile)(DataField)
+        End Function
+
+        Public Function CellText(iZeile As Integer) As String
+            Dim v As Object = CellValue(iZeile)
+            Dim d As Object = ValueItems.Anzeige(v)
+            If d IsNot Nothing AndAlso Not TypeOf d Is Image Then Return d.ToString()
+            If NumberFormat <> "" AndAlso TypeOf v Is IFormattable Then Return CType(v, IFormattable).ToString(NumberFormat, Nothing)
+            Return Convert.ToString(v)
+        End Function
+
+        ' Text in the filter bar; setting it filters the rows at once.
+        Public Property FilterText As String
+            Get
+                Return m_Filter
+            End Get
+            Set(value As String)
+                m_Filter = If(value, "")
+                m_Grid.FilterboxSetzen(Me)
+                m_Grid.FilterAnwenden()
+            End Set
+        End Property
+    End Class
+
+    Public Class C1DisplayColumnCollection
+        Private ReadOnly m_Spalten As C1DataColumnCollection
+
+        Friend Sub New(spalten As C1DataColumnCollection)
+            m_Spalten = spalten
+        End Sub
+
+        Default Public ReadOnly Property Item(index As Integer) As C1DisplayColumn
+            Get
+                Return m_Spalten(index).m_Anzeige
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(sName As String) As C1DisplayColumn
+            Get
+                Return m_Spalten(sName).m_Anzeige
+            End Get
+        End Property
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Spalten.Count
+            End Get
+        End Property
+    End Class
+
+    Public Class C1DisplayColumn
+        Private ReadOnly m_Grid As C1TrueDBGrid
+        Private ReadOnly m_Spalte As DataGridViewColumn
+
+        Friend Sub New(grid As C1TrueDBGrid, spalte As DataGridViewColumn)
+            m_Grid = grid
+            m_Spalte = spalte
+            Style = New GridStyle(spalte.DefaultCellStyle)
+        End Sub
+
+        Public ReadOnly Property Style As GridStyle
+
+        ' Width 0 hides the column.
+        Public Property Width As Integer
+            Get
+                Return If(m_Spalte.Visible, m_Spalte.Width, 0)
+            End Get
+            Set(value As Integer)
+                m_Spalte.Visible = value >= m_Spalte.MinimumWidth
+                If m_Spalte.Visible Then m_Spalte.Width = value
+            End Set
+        End Property
+
+        Public Property Locked As Boolean
+            Get
+                Return m_Spalte.ReadOnly
+            End Get
+            Set(value As Boolean)
+                m_Spalte.ReadOnly = value
+            End Set
+        End Property
+
+        Public Sub AutoSize()
+            m_Grid.AutoResizeColumn(m_Spalte.Index, DataGridViewAutoSizeColumnMode.AllCells)
+        End Sub
+    End Class
+
+    Public Class GridStyle
+        Private ReadOnly m_Stil As DataGridViewCellStyle
+        Private m_Ausrichtung As AlignHorzEnum
+
+        Friend Sub New(Optional stil As DataGridViewCellStyle = Nothing)
+            m_Stil = If(stil, New DataGridViewCellStyle)
+        End Sub
+
+        Public Property HorizontalAlignment As AlignHorzEnum
+            Get
+                Return m_Ausrichtung
+            End Get
+            Set(value As AlignHorzEnum)
+                m_Ausrichtung = value
+                m_Stil.Alignment = If(value = AlignHorzEnum.Center, DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.NotSet)
+            End Set
+        End Property
+
+        Public Property Font As Font
+            Get
+                Return m_Stil.Font
+            End Get
+            Set(value As Font)
+                m_Stil.Font = value
+            End Set
+        End Property
+
+        Public Property ForeColor As Color
+            Get
+                Return m_Stil.ForeColor
+            End Get
+            Set(value As Color)
+                m_Stil.ForeColor = value
+            End Set
+        End Property
+    End Class
+
+    Public Class ValueItems
+        Public ReadOnly Property Values As New List(Of ValueItem)
+        Public Property Translate As Boolean
+
+        ' What a cell value is shown as, Nothing when it is not translated.
+        Friend Function Anzeige(v As Object) As Object
+            If Not Translate OrElse v Is Nothing OrElse IsDBNull(v) Then Return Nothing
+            For Each it As ValueItem In Values
+                If it.Value Is Nothing Then Continue For
+                If If(IsNumeric(v) AndAlso IsNumeric(it.Value), CDec(v) = CDec(it.Value), String.Equals(v.ToString(), it.Value.ToString(), StringComparison.OrdinalIgnoreCase)) Then Return it.DisplayValue
+            Next
+            Return Nothing
+        End Function
+    End Class
+
+    Public Class ValueItem
+        Public Property Value As Object
+        Public Property DisplayValue As Object
+    End Class
+
+    Public Class SplitCollection
+        Private ReadOnly m_Split As GridSplit
+
+        Friend Sub New(grid As C1TrueDBGrid)
+            m_Split = New GridSplit(grid)
+        End Sub
+
+        ' There is one split only.
+        Default Public ReadOnly Property Item(index As Integer) As GridSplit
+            Get
+                Return {m_Split}(index)
+            End Get
+        End Property
+    End Class
+
+    Public Class GridSplit
+        Public ReadOnly Property Rows As ViewRowCollection
+        Public ReadOnly Property DisplayColumns As C1DisplayColumnCollection
+
+        Friend Sub New(grid As C1TrueDBGrid)
+            Rows = New ViewRowCollection(grid)
+            DisplayColumns = New C1DisplayColumnCollection(grid.Columns)
+        End Sub
+    End Class
+
+    Public Class ViewRowCollection
+        Private ReadOnly m_Grid As C1TrueDBGrid
+
+        Friend Sub New(grid As C1TrueDBGrid)
+            m_Grid = grid
+        End Sub
+
+        ' Displayed data rows, without the new-row line.
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Grid.Zeilen
+            End Get
+        End Property
+    End Class
+
+    Public Class SelectedRowCollection
+        Inherits List(Of Integer)
+    End Class
+
+    Public Class PreviewInfo
+        Public Property Location As Point
+        Public Property Size As Size
+        Public Property ZoomFactor As Double
+    End Class
+
+    Public Class RowColChangeEventArgs
+        Inherits EventArgs
+    End Class
+
+    Public Class ColEventArgs
+        Inherits EventArgs
+    End Class
+
+    Public Class FetchCellTipsEventArgs
+        Inherits EventArgs
+        Public Property ColIndex As Integer
+        Public Property CellTip As String
+    End Class
+
+    Public Class FetchScrollTipsEventArgs
+        Inherits EventArgs
+        Public Property ScrollBar As ScrollBarEnum
+        Public Property ColIndex As Integer
+        Public Property Row As Integer
+        Public Property ScrollTip As String
+        Public ReadOnly Property TipStyle As New GridStyle
+    End Class
+
+    Public Enum AlignHorzEnum
+        General
+        Center
+    End Enum
+
+    Public Enum CellTipEnum
+        NoCellTips
+        Floating
+        ToolTip
+    End Enum
+
+    Public Enum TabActionEnum
+        ControlNavigation
+        ColumnNavigation
+    End Enum
+
+    Public Enum VisualStyle
+        Office2010Silver
+        Office2010Black
+    End Enum
+
+    Public Enum ScrollBarEnum
+        Horizontal
+        Vertical
+    End Enum
+
+    Public Enum RowSelectorEnum
+        AllRows
+    End Enum
+
+End Namespace
