@@ -27,6 +27,7 @@ INSERT INTO PruefSchrittStatus (PruefschrittStatusNr, Bezeichnung, Beschreibung,
  (4, 'Zurückgestellt', '4 Zurückgestellt', 1, NOW(), NOW(), 1),
  (5, 'In Prüfung ISI', '5 In Prüfung ISI', 1, NOW(), NOW(), 1),
  (6, 'Abgeschlossen', '6 Abgeschlossen', 1, NOW(), NOW(), 1),
+ (7, '(nicht verwendet)', '7 nicht verwendet: die Status laufen lückenlos von 1 bis 8', 1, NOW(), NOW(), 1),
  (8, 'Resultat in Arbeit', '8 Resultat in Arbeit', 1, NOW(), NOW(), 1);
 
 INSERT INTO PruefschrittResultatText (PruefschrittTextnr, Bezeichnung, Aktiv, Erstellt_am, Mutiert_am, Mutierer) VALUES

@@ -29,9 +29,9 @@ start_db() {
       --user="$(id -un)" >/dev/null
     fresh=1
   fi
-  (mariadbd --no-defaults --datadir="$run/mariadb" --socket="$sock" --bind-address=127.0.0.1 \
+  (setsid mariadbd --no-defaults --datadir="$run/mariadb" --socket="$sock" --bind-address=127.0.0.1 \
      --port="$port_db" --lower-case-table-names=1 --user="$(id -un)" --pid-file="$run/mariadb.pid" \
-     --log-error="$run/mariadb.log" &)
+     --log-error="$run/mariadb.log" </dev/null >/dev/null 2>&1 &)
   for i in $(seq 1 60); do mysql_root -e "select 1" >/dev/null 2>&1 && break; sleep 0.5; done
   if [ $fresh = 1 ] || ! mysql_root -e "use assetmgmt" >/dev/null 2>&1; then load_db; fi
 }
@@ -39,13 +39,15 @@ start_db() {
 start_sql() {
   if (exec 3<>/dev/tcp/127.0.0.1/$port_sql) 2>/dev/null; then return; fi
   [ -d "$top/stubs/SqlServer" ] || return 0
-  dotnet build -v q -nologo "$top/stubs/SqlServer" >/dev/null
-  (cd "$top/stubs/SqlServer" && dotnet run --no-build >"$run/sqlserver.log" 2>&1 &)
+  dotnet build -v q -nologo -nodeReuse:false -p:UseSharedCompilation=false "$top/stubs/SqlServer" >/dev/null
+  (cd "$top/stubs/SqlServer" && exec setsid dotnet run --no-build </dev/null >"$run/sqlserver.log" 2>&1) &
+  echo $! > "$run/sqlserver.pid"
   for i in $(seq 1 60); do (exec 3<>/dev/tcp/127.0.0.1/$port_sql) 2>/dev/null && break; sleep 0.5; done
 }
 
 stop_all() {
-  pkill -f "stubs/SqlServer" 2>/dev/null || true
+  [ -f "$run/sqlserver.pid" ] && kill "$(cat "$run/sqlserver.pid")" 2>/dev/null || true
+  pkill -f "$top/stubs/SqlServer/bin" 2>/dev/null || true
   [ -f "$run/mariadb.pid" ] && kill "$(cat "$run/mariadb.pid")" 2>/dev/null || true
 }
 

@@ -5,7 +5,7 @@ set -e
 top=$(cd "$(dirname "$0")/.." && pwd)
 cd "$top"
 exe=001_AssetMgmt/src/bin/Debug/net48/AssetMgmt.exe
-[ -f "$exe" ] || dotnet build AssetMgmt.sln -clp:ErrorsOnly -nologo -v q
+[ -f "$exe" ] || dotnet build AssetMgmt.sln -clp:ErrorsOnly -nologo -v q -nodeReuse:false -p:UseSharedCompilation=false
 scripts/services.sh start
 cd "$(dirname "$exe")"
 if [ -n "$DISPLAY" ]; then MONO_IOMAP=all exec mono AssetMgmt.exe "$@"; fi

@@ -4,7 +4,7 @@
 set -e
 top=$(cd "$(dirname "$0")/.." && pwd)
 cd "$top"
-dotnet build AssetMgmt.sln -clp:ErrorsOnly -nologo -v q
+dotnet build AssetMgmt.sln -clp:ErrorsOnly -nologo -v q -nodeReuse:false -p:UseSharedCompilation=false
 scripts/services.sh start
 runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')" \
   -path '*xunit.runner.console/2.9.3/tools/net472/xunit.console.exe' | head -n 1)

@@ -53,6 +53,7 @@ Public Class MassnahmeDetailBearbeitung
     '-------------------------------------------------------------------------------------------------
     Private Sub FormularClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If FormReadonly Then Exit Sub
+        evh.pruefschrittResultat_Close(Handler, Massnahmenr)
 
         ' Choosing Cancel in the prompt keeps the form open. Choosing Yes or No lets it close.
         If Check_Changes() = False Then
@@ -274,6 +275,7 @@ Public Class MassnahmeDetailBearbeitung
         ' Clearing the flag stops FormClosing from asking again about changes that were just
         ' saved.
         FormDataChanged = False
+        evh.PruefplanResultat_Save(Handler, Massnahmenr)
 
     End Sub
     Private Sub TSBtnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnQuit.Click

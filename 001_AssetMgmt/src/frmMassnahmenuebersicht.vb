@@ -300,7 +300,7 @@ Public Class frmMassnahmenuebersicht
     End Sub
     Private Sub AbschliessenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AbschliessenToolStripMenuItem.Click
         If MsgBox("Ist die Massnahme definitiv abgeschlossen?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
-            Me.Massnahme.Get_Data(CInt(Me.C1Daten.Columns("PruefschrittNr").Value))
+            Me.Massnahme.Get_Data(CInt(Me.C1Daten.Columns("MassnahmeNr").Value))
             Dim frmWeitergabe As New frmWeitergabe(CInt(Me.Massnahme.iMassnahmeNr), CInt(Me.Massnahme.iVerantwortungIsINr))
 
             frmWeitergabe.ShowDialog()

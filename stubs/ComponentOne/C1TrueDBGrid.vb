@@ -2,6 +2,8 @@
 ' binding to a DataTable, a DataSet table or a DataView, the current row (Bookmark) and its column
 ' values, RowColChange, the filter bar (FilterText, FilterChange), value items shown as images or
 ' text, AfterColUpdate, cell and scroll tips, delimited export, layout files and a print preview.
+' The DataGridView runs in virtual mode on a DataView: it reads and writes the cells through this
+' class, and a new row is added here (AllowAddNew) rather than by the DataGridView's own new row.
 Imports System.IO
 
 Namespace C1.Win.C1TrueDBGrid
@@ -21,7 +23,8 @@ Namespace C1.Win.C1TrueDBGrid
         Friend m_Sicht As DataView
         Private m_Pos As Integer = -1
         Private m_Spalte As Integer = -1
-        Private m_Intern, m_Synchron, m_FilterBar As Boolean
+        Private m_Zelle, m_FilterBar, m_NeueZeile, m_EigeneSicht As Boolean
+        Private m_Intern As Integer
         Private ReadOnly m_Spalten As New C1DataColumnCollection
         Private ReadOnly m_Gewaehlt As New List(Of C1DataColumn)
         Private ReadOnly m_Tip As New ToolTip
@@ -40,7 +43,7 @@ Namespace C1.Win.C1TrueDBGrid
         Public Property ScrollTips As Boolean
 
         Public Sub New()
-            AutoGenerateColumns = False
+            VirtualMode = True
             AllowUserToAddRows = False
             AllowUserToDeleteRows = False
             ShowCellToolTips = False
@@ -53,7 +56,7 @@ Namespace C1.Win.C1TrueDBGrid
             End Get
             Set(value As Object)
                 m_Quelle = value
-                Binden(Sicht())
+                Binden(Quelle())
             End Set
         End Property
 
@@ -64,26 +67,32 @@ Namespace C1.Win.C1TrueDBGrid
             End Get
             Set(value As String)
                 m_Member = If(value, "")
-                Dim v As DataView = Sicht()
-                If v Is Nothing OrElse m_Sicht Is Nothing OrElse v.Table IsNot m_Sicht.Table Then Binden(v)
+                Dim q As Object = Quelle()
+                If q Is Nothing OrElse m_Sicht Is Nothing OrElse (q IsNot m_Sicht AndAlso q IsNot m_Sicht.Table) Then Binden(q)
             End Set
         End Property
 
-        Private Function Sicht() As DataView
-            If TypeOf m_Quelle Is DataView Then Return CType(m_Quelle, DataView)
-            If TypeOf m_Quelle Is DataTable Then Return New DataView(CType(m_Quelle, DataTable))
+        ' The DataView or DataTable shown, Nothing without one.
+        Private Function Quelle() As Object
+            If TypeOf m_Quelle Is DataView OrElse TypeOf m_Quelle Is DataTable Then Return m_Quelle
             Dim ds As DataSet = TryCast(m_Quelle, DataSet)
-            If ds IsNot Nothing AndAlso ds.Tables.Contains(m_Member) Then Return New DataView(ds.Tables(m_Member))
+            If ds IsNot Nothing AndAlso ds.Tables.Contains(m_Member) Then Return ds.Tables(m_Member)
             Return Nothing
         End Function
 
         ' Builds one column per table column (filters and value items start empty) and moves to the
-        ' first row.
-        Private Sub Binden(v As DataView)
-            If v Is Nothing AndAlso m_Sicht Is Nothing Then Return
-            m_Intern = True
+        ' first row. A table is shown through a DataView of its own.
+        Private Sub Binden(q As Object)
+            If q Is Nothing AndAlso m_Sicht Is Nothing Then Return
+            If m_Sicht IsNot Nothing Then
+                RemoveHandler m_Sicht.ListChanged, AddressOf ListeGeaendert
+                If m_EigeneSicht Then m_Sicht.Dispose()
+            End If
+            m_EigeneSicht = TypeOf q Is DataTable
+            Dim v As DataView = If(m_EigeneSicht, New DataView(CType(q, DataTable)), CType(q, DataView))
+            m_Intern += 1
             Try
-                MyBase.DataSource = Nothing
+                MyBase.Rows.Clear()
                 MyBase.Columns.Clear()
                 For Each c As C1DataColumn In m_Spalten
                     If c.m_Box IsNot Nothing Then c.m_Box.Dispose()
@@ -95,28 +104,90 @@ Namespace C1.Win.C1TrueDBGrid
                     For Each dc As DataColumn In v.Table.Columns
                         Dim gc As DataGridViewColumn = If(dc.DataType Is GetType(Boolean), New DataGridViewCheckBoxColumn, New DataGridViewTextBoxColumn)
                         gc.Name = dc.ColumnName
-                        gc.DataPropertyName = dc.ColumnName
+                        gc.ValueType = dc.DataType
                         gc.HeaderText = dc.ColumnName
                         gc.SortMode = DataGridViewColumnSortMode.NotSortable
                         MyBase.Columns.Add(gc)
                         Dim c As New C1DataColumn(Me, dc, gc)
                         If m_FilterBar Then
-                            c.m_Box = New TextBox With {.Tag = c}
+                            c.m_Box = New TextBox With {.Tag = c, .Visible = False}
                             AddHandler c.m_Box.TextChanged, AddressOf FilterEingabe
                             Controls.Add(c.m_Box)
                         End If
                         m_Spalten.Add(c)
                     Next
-                    MyBase.DataSource = v
+                    AddHandler v.ListChanged, AddressOf ListeGeaendert
                 End If
                 m_Pos = If(v IsNot Nothing AndAlso v.Count > 0, 0, -1)
                 m_Spalte = -1
             Finally
-                m_Intern = False
+                m_Intern -= 1
             End Try
-            m_Synchron = MyBase.Rows.Count > 0
-            Invalidate()
+            ZeilenAbgleichen()
+            Zeigen()
             If m_Pos = 0 Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs)
+        End Sub
+
+        Private Sub ListeGeaendert(sender As Object, e As ComponentModel.ListChangedEventArgs)
+            ZeilenAbgleichen()
+        End Sub
+
+        ' One grid row per row of the view, and one more for a new row when AllowAddNew is on. The
+        ' current row stays within the rows.
+        Private Sub ZeilenAbgleichen()
+            m_Pos = Math.Min(Math.Max(m_Pos, 0), Zeilen - 1)
+            Dim n As Integer = If(MyBase.ColumnCount = 0, 0, Zeilen + If(m_NeueZeile, 1, 0))
+            m_Intern += 1
+            Try
+                If MyBase.RowCount <> n Then MyBase.RowCount = n
+            Finally
+                m_Intern -= 1
+            End Try
+            Invalidate()
+        End Sub
+
+        Protected Overrides Sub OnCellValueNeeded(e As DataGridViewCellValueEventArgs)
+            MyBase.OnCellValueNeeded(e)
+            If e.RowIndex < Zeilen AndAlso e.ColumnIndex < m_Spalten.Count Then e.Value = m_Sicht(e.RowIndex)(e.ColumnIndex)
+        End Sub
+
+        ' A value typed into the last (new) row starts a new record: AfterInsert and AfterColUpdate
+        ' see it as the current row, then it is added to the table.
+        Protected Overrides Sub OnCellValuePushed(e As DataGridViewCellValueEventArgs)
+            MyBase.OnCellValuePushed(e)
+            If m_Sicht Is Nothing OrElse e.ColumnIndex >= m_Spalten.Count Then Return
+            Dim neu As DataRowView = Nothing
+            If e.RowIndex >= Zeilen Then
+                neu = m_Sicht.AddNew()
+                m_Pos = Zeilen - 1
+            Else
+                m_Pos = e.RowIndex
+            End If
+            Schreiben(m_Spalten(e.ColumnIndex).DataField, e.Value)
+            If neu IsNot Nothing Then RaiseEvent AfterInsert(Me, EventArgs.Empty)
+            RaiseEvent AfterColUpdate(Me, New ColEventArgs)
+            If neu Is Nothing Then Return
+            Try
+                neu.EndEdit()
+            Catch ex As Exception
+                neu.CancelEdit()
+                MessageBox.Show(ex.Message)
+            End Try
+        End Sub
+
+        ' Rows the user deleted leave the view too.
+        Protected Overrides Sub OnRowsRemoved(e As DataGridViewRowsRemovedEventArgs)
+            MyBase.OnRowsRemoved(e)
+            If m_Intern > 0 OrElse m_Sicht Is Nothing Then Return
+            m_Intern += 1
+            Try
+                For i As Integer = Math.Min(e.RowIndex + e.RowCount, Zeilen) - 1 To e.RowIndex Step -1
+                    m_Sicht(i).Delete()
+                Next
+            Finally
+                m_Intern -= 1
+            End Try
+            ZeilenAbgleichen()
         End Sub
 
         Public Shadows ReadOnly Property Columns As C1DataColumnCollection
@@ -151,11 +222,11 @@ Namespace C1.Win.C1TrueDBGrid
         End Function
 
         Friend Sub Schreiben(sFeld As String, value As Object)
-            m_Intern = True
+            m_Intern += 1
             Try
                 Zeile()(sFeld) = If(value, DBNull.Value)
             Finally
-                m_Intern = False
+                m_Intern -= 1
             End Try
         End Sub
 
@@ -164,23 +235,24 @@ Namespace C1.Win.C1TrueDBGrid
             If m_Pos < 0 OrElse m_Pos >= MyBase.Rows.Count Then Return
             Dim gc As DataGridViewColumn = If(CurrentCell IsNot Nothing, MyBase.Columns(CurrentCell.ColumnIndex), MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible))
             If gc Is Nothing OrElse Not gc.Visible Then Return
-            m_Intern = True
+            m_Intern += 1
             Try
                 CurrentCell = MyBase.Rows(m_Pos).Cells(gc.Index)
             Catch
             Finally
-                m_Intern = False
+                m_Intern -= 1
             End Try
         End Sub
 
         Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
-            If m_Intern OrElse CurrentCell Is Nothing OrElse CurrentCell.RowIndex >= Zeilen Then Return
+            Dim bHatte As Boolean = m_Zelle
+            m_Zelle = CurrentCell IsNot Nothing
+            If m_Intern > 0 OrElse CurrentCell Is Nothing OrElse CurrentCell.RowIndex >= Zeilen Then Return
             Dim r As Integer = CurrentCell.RowIndex, c As Integer = CurrentCell.ColumnIndex
-            If Not m_Synchron Then
-                ' The DataGridView has just filled its rows (it binds late, once on a form): the
+            If Not bHatte Then
+                ' The DataGridView picks a first cell itself (new handle, rows filled): the
                 ' current row stays where it was.
-                m_Synchron = True
                 m_Spalte = c
                 If r <> m_Pos Then Zeigen()
             ElseIf r <> m_Pos OrElse (c <> m_Spalte AndAlso m_Spalte <> -1) Then
@@ -190,18 +262,6 @@ Namespace C1.Win.C1TrueDBGrid
             Else
                 m_Spalte = c
             End If
-        End Sub
-
-        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
-            MyBase.OnCellValueChanged(e)
-            If m_Intern OrElse e.RowIndex < 0 OrElse e.RowIndex >= Zeilen Then Return
-            m_Pos = e.RowIndex
-            RaiseEvent AfterColUpdate(Me, New ColEventArgs)
-        End Sub
-
-        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            MyBase.OnUserAddedRow(e)
-            RaiseEvent AfterInsert(Me, EventArgs.Empty)
         End Sub
 
         ' Row under the client y position, -1 for the header or empty space.
@@ -253,10 +313,11 @@ Namespace C1.Win.C1TrueDBGrid
 
         Public Property AllowAddNew As Boolean
             Get
-                Return AllowUserToAddRows
+                Return m_NeueZeile
             End Get
             Set(value As Boolean)
-                AllowUserToAddRows = value
+                m_NeueZeile = value
+                ZeilenAbgleichen()
             End Set
         End Property
 
@@ -288,7 +349,6 @@ Namespace C1.Win.C1TrueDBGrid
                 Dim h As Integer = Font.Height + 8
                 ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
                 ColumnHeadersHeight = If(value, 2 * h, h)
-                ColumnHeadersDefaultCellStyle.Padding = New Padding(0, 0, 0, If(value, h, 0))
             End Set
         End Property
 
@@ -298,13 +358,14 @@ Namespace C1.Win.C1TrueDBGrid
                 If c.m_Box Is Nothing Then Continue For
                 Dim r As Rectangle = GetColumnDisplayRectangle(c.m_Spalte.Index, False)
                 Dim b As New Rectangle(r.X + 1, r.Y + ColumnHeadersHeight - c.m_Box.Height - 2, r.Width - 2, c.m_Box.Height)
-                If c.m_Box.Bounds <> b Then c.m_Box.Bounds = b
-                c.m_Box.Visible = r.Width > 2
+                Dim bZeigen As Boolean = r.Width > 8
+                If c.m_Box.Visible <> bZeigen Then c.m_Box.Visible = bZeigen
+                If bZeigen AndAlso c.m_Box.Bounds <> b Then c.m_Box.Bounds = b
             Next
         End Sub
 
         Private Sub FilterEingabe(sender As Object, e As EventArgs)
-            If m_Intern Then Return
+            If m_Intern > 0 Then Return
             Dim tb As TextBox = CType(sender, TextBox)
             CType(tb.Tag, C1DataColumn).m_Filter = tb.Text
             FilterAnwenden()
@@ -330,11 +391,11 @@ Namespace C1.Win.C1TrueDBGrid
                     teile.Add("CONVERT(" & sFeld & ", 'System.String') LIKE '" & m & "*'")
                 End If
             Next
-            m_Intern = True
+            m_Intern += 1
             Try
                 m_Sicht.RowFilter = String.Join(" AND ", teile)
             Finally
-                m_Intern = False
+                m_Intern -= 1
             End Try
             m_Pos = If(Zeilen > 0, 0, -1)
             Zeigen()
@@ -343,9 +404,9 @@ Namespace C1.Win.C1TrueDBGrid
 
         Friend Sub FilterboxSetzen(c As C1DataColumn)
             If c.m_Box Is Nothing Then Return
-            m_Intern = True
+            m_Intern += 1
             c.m_Box.Text = c.m_Filter
-            m_Intern = False
+            m_Intern -= 1
         End Sub
 
         Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
@@ -357,10 +418,18 @@ Namespace C1.Win.C1TrueDBGrid
             e.FormattingApplied = True
         End Sub
 
-        ' Value items with an image are drawn centred in the cell.
+        ' With the filter bar the caption goes into the upper half of the header; value items with
+        ' an image are drawn centred in the cell.
         Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
             MyBase.OnCellPainting(e)
-            If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_Spalten.Count Then Return
+            If e.Handled OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_Spalten.Count Then Return
+            If e.RowIndex = -1 Then
+                If Not m_FilterBar Then Return
+                e.PaintBackground(e.CellBounds, False)
+                TextRenderer.DrawText(e.Graphics, m_Spalten(e.ColumnIndex).Caption, e.CellStyle.Font, New Rectangle(e.CellBounds.X + 2, e.CellBounds.Y, e.CellBounds.Width - 4, e.CellBounds.Height \ 2), e.CellStyle.ForeColor, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
+                e.Handled = True
+                Return
+            End If
             Dim b As Image = TryCast(m_Spalten(e.ColumnIndex).ValueItems.Anzeige(e.Value), Image)
             If b Is Nothing Then Return
             e.PaintBackground(e.ClipBounds, (e.State And DataGridViewElementStates.Selected) <> 0)
@@ -389,7 +458,7 @@ Namespace C1.Win.C1TrueDBGrid
         End Sub
 
         ' Writes the displayed rows and visible columns as delimited text.
-        Public Sub ExportToDelimitedFile(sDatei As String, zeilen As RowSelectorEnum, sTrenner As String, sVor As String, sNach As String, bKopf As Boolean, sKodierung As String)
+        Public Sub ExportToDelimitedFile(sDatei As String, auswahl As RowSelectorEnum, sTrenner As String, sVor As String, sNach As String, bKopf As Boolean, sKodierung As String)
             Dim sp As List(Of C1DataColumn) = m_Spalten.FindAll(Function(c) c.m_Spalte.Visible)
             Using w As New StreamWriter(sDatei, False, System.Text.Encoding.GetEncoding(sKodierung))
                 If bKopf Then w.WriteLine(String.Join(sTrenner, sp.Select(Function(c) sVor & c.Caption & sNach)))

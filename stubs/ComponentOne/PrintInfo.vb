@@ -52,6 +52,12 @@ Namespace C1.Win.C1TrueDBGrid
         ' Page header, column captions and rows in equally wide columns; in the footer "\p" is the
         ' page number and "\P" the page count.
         Public Sub PrintPreview()
+            Using dlg As New PrintPreviewDialog With {.Document = Dokument()}
+                dlg.ShowDialog()
+            End Using
+        End Sub
+
+        Private Function Dokument() As PrintDocument
             Dim doc As New PrintDocument With {.DefaultPageSettings = PageSettings}
             Dim iZeile, iSeite As Integer
             AddHandler doc.BeginPrint, Sub()
@@ -87,10 +93,8 @@ Namespace C1.Win.C1TrueDBGrid
                     g.DrawString(PageFooter.Replace("\p", iSeite.ToString()).Replace("\P", seiten.ToString()), f, Brushes.Black, r.Left, r.Bottom - 2 * zh)
                     e.HasMorePages = iZeile < m_Grid.Zeilen
                 End Sub
-            Using dlg As New PrintPreviewDialog With {.Document = doc}
-                dlg.ShowDialog()
-            End Using
-        End Sub
+            Return doc
+        End Function
     End Class
 
 End Namespace

@@ -27,7 +27,7 @@ Partial Friend Class clsTdsSitzung
         Try
             Dim iTyp, iStatus As Integer
             Do Until m_bEnde OrElse Not Empfangen(iTyp, iStatus)
-                If (iStatus And 8) <> 0 Then m_bFmtOnly = False : m_bBrowse = False
+                If (iStatus And &H18) <> 0 Then m_bFmtOnly = False : m_bBrowse = False   ' reset of a pooled connection
                 Select Case iTyp
                     Case &H12 : Prelogin()
                     Case &H10 : Anmelden()
@@ -85,61 +85,62 @@ Partial Friend Class clsTdsSitzung
         Done(&HFD, 0, 0, 0)
     End Sub
 
-    ' SQL batch: the SET FMTONLY / NO_BROWSETABLE options that SqlClient wraps around schema
-    ' requests are kept here; every piece between them goes to MariaDB.
     Private Sub Stapel()
         m_p = BitConverter.ToInt32(m_e, 0)
-        Dim sTeile = s_rxOptionen.Split(Encoding.Unicode.GetString(m_e, m_p, m_e.Length - m_p))
         Dim lAnzahl As Long = -1
+        If Stapeltext(Encoding.Unicode.GetString(m_e, m_p, m_e.Length - m_p), New clsParameter() {}, &HFD, lAnzahl) Then
+            Done(&HFD, If(lAnzahl >= 0, &H10, 0), 0, Math.Max(lAnzahl, 0))
+        Else
+            Done(&HFD, 2, 0, 0)
+        End If
+    End Sub
+
+    ' SQL text: the SET FMTONLY / NO_BROWSETABLE options that SqlClient puts around schema
+    ' requests are kept here; every piece between them goes to MariaDB with the parameters.
+    Private Function Stapeltext(sText As String, oParameter As IEnumerable(Of clsParameter), iToken As Byte, ByRef lAnzahl As Long) As Boolean
+        Dim sTeile = s_rxOptionen.Split(sText)
         For i = 0 To sTeile.Length - 1 Step 3
             If i > 0 Then
                 Dim bAn = sTeile(i - 1).ToUpper() = "ON"
                 If sTeile(i - 2).ToUpper() = "FMTONLY" Then m_bFmtOnly = bAn Else m_bBrowse = bAn
             End If
             Dim sSql = sTeile(i)
-            If Regex.IsMatch(sSql, "[^\s;]") AndAlso Not Ausfuehren(Function() New MySqlCommand(Uebersetze(sSql), m_oMySql), &HFD, lAnzahl) Then
-                Done(&HFD, 2, 0, 0)
-                Return
-            End If
+            If Regex.IsMatch(sSql, "[^\s;]") AndAlso Not Ausfuehren(
+                Function()
+                    Dim cmd As New MySqlCommand(Uebersetze(sSql), m_oMySql)
+                    For Each p In oParameter
+                        cmd.Parameters.AddWithValue(p.sName, p.oWert)
+                    Next
+                    Return cmd
+                End Function, iToken, lAnzahl) Then Return False
         Next
-        Done(&HFD, If(lAnzahl >= 0, &H10, 0), 0, Math.Max(lAnzahl, 0))
-    End Sub
+        Return True
+    End Function
 
-    ' RPC: sp_executesql (parameterised text) or a procedure, whose declared parameters
-    ' (MariaDB's information_schema) take the call's values by name.
+    ' RPC: sp_executesql (parameterised text) or a procedure.
     Private Sub Prozeduraufruf()
         m_p = BitConverter.ToInt32(m_e, 0)
         Dim iLaenge = LUShort(), sName As String
         If iLaenge = &HFFFF Then sName = If(LUShort() = 10, "sp_executesql", "?") Else sName = LText(iLaenge)
+        sName = Uebersetze(sName).Replace("`", "")
         LUShort()
-        Dim oParameter As New List(Of clsParameter), lAnzahl As Long = -1
-        Dim bOk = Ausfuehren(
-            Function()
-                While m_p < m_e.Length
-                    oParameter.Add(LiesParameter())
-                End While
-                sName = Uebersetze(sName).Replace("`", "")
-                Dim cmd As MySqlCommand
-                If sName.EndsWith("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
-                    cmd = New MySqlCommand(Uebersetze(CStr(oParameter(0).oWert)), m_oMySql)
-                    For Each p In oParameter.Skip(2)
-                        cmd.Parameters.AddWithValue(p.sName, p.oWert)
-                    Next
-                    Return cmd
-                End If
-                cmd = New MySqlCommand(sName, m_oMySql) With {.CommandType = CommandType.StoredProcedure}
-                MySqlCommandBuilder.DeriveParameters(cmd)
-                For Each oZiel As MySqlParameter In cmd.Parameters
-                    oZiel.Value = DBNull.Value
-                Next
-                For Each p In oParameter
-                    p.oZiel = cmd.Parameters.Cast(Of MySqlParameter).FirstOrDefault(
-                        Function(x) String.Equals(x.ParameterName.TrimStart("@"c), p.sName.TrimStart("@"c), StringComparison.OrdinalIgnoreCase))
-                    If p.oZiel Is Nothing Then Throw New ArgumentException(p.sName & " is not a parameter for procedure " & sName & ".")
-                    p.oZiel.Value = p.oWert
-                Next
-                Return cmd
-            End Function, &HFF, lAnzahl)
+        Dim oParameter As New List(Of clsParameter), lAnzahl As Long = -1, bOk As Boolean
+        Try
+            While m_p < m_e.Length
+                oParameter.Add(LiesParameter())
+            End While
+        Catch ex As Exception
+            Fehler(50000, ex.Message, 16)
+            Done(&HFE, 2, 0, 0)
+            Return
+        End Try
+        If sName.EndsWith("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
+            Dim bFmtOnly = m_bFmtOnly, bBrowse = m_bBrowse   ' SET options in sp_executesql end with it
+            bOk = Stapeltext(CStr(oParameter(0).oWert), oParameter.Skip(2), &HFF, lAnzahl)
+            m_bFmtOnly = bFmtOnly : m_bBrowse = bBrowse
+        Else
+            bOk = Ausfuehren(Function() Prozedur(sName, oParameter), &HFF, lAnzahl)
+        End If
         If Not bOk Then Done(&HFE, 2, 0, 0) : Return
         If lAnzahl >= 0 Then Done(&HFF, &H11, 0, lAnzahl)
         m_w.Write(CByte(&H79)) : m_w.Write(0)
@@ -153,6 +154,23 @@ Partial Friend Class clsTdsSitzung
         Next
         Done(&HFE, 0, 0, 0)
     End Sub
+
+    ' The procedure's declared parameters (MariaDB's information_schema) take the call's values by
+    ' name, without @ and ignoring case; one the call leaves out is NULL.
+    Private Function Prozedur(sName As String, oParameter As List(Of clsParameter)) As MySqlCommand
+        Dim cmd As New MySqlCommand(sName, m_oMySql) With {.CommandType = CommandType.StoredProcedure}
+        MySqlCommandBuilder.DeriveParameters(cmd)
+        For Each oZiel As MySqlParameter In cmd.Parameters
+            oZiel.Value = DBNull.Value
+        Next
+        For Each p In oParameter
+            p.oZiel = cmd.Parameters.Cast(Of MySqlParameter).FirstOrDefault(
+                Function(x) String.Equals(x.ParameterName.TrimStart("@"c), p.sName.TrimStart("@"c), StringComparison.OrdinalIgnoreCase))
+            If p.oZiel Is Nothing Then Throw New ArgumentException(p.sName & " is not a parameter for procedure " & sName & ".")
+            p.oZiel.Value = p.oWert
+        Next
+        Return cmd
+    End Function
 
     ' Transaction manager request: begin (5), commit (7), rollback (8).
     Private Sub Transaktion()
