@@ -421,18 +421,19 @@ BEGIN
                          IF(TRIM(COALESCE(sqlwhere, '')) = '', '', CONCAT(' WHERE ', get_sqlwhere(sqlwhere))), ' GROUP BY Status) x'), '', 'Status');
 END//
 
--- Value lists of report parameters (Auswertungsparameter.Feldbezug).
+-- Value lists of report parameters (Auswertungsparameter.Feldbezug); the F1 lookup hides and returns column 0.
+-- KeyValue is text: the form maps typed text to it as a string (cbe.Keyvalue).
 CREATE OR REPLACE PROCEDURE SP_Mitarbeiter_Liste()
-SELECT TRIM(CONCAT(COALESCE(m.name, ''), ' ', COALESCE(m.vorname, ''))) AS Bezeichnung, m.mitarbeiternr AS KeyValue,
+SELECT CAST(m.mitarbeiternr AS CHAR) AS KeyValue, TRIM(CONCAT(COALESCE(m.name, ''), ' ', COALESCE(m.vorname, ''))) AS Bezeichnung,
        COALESCE(m.tgnummer, '') AS Searchvalue1
 FROM mitarbeiter m WHERE m.aktiv = 1 ORDER BY Bezeichnung//
 
 CREATE OR REPLACE PROCEDURE SP_Status_Liste()
-SELECT COALESCE(s.Bezeichnung, '') AS Bezeichnung, s.PruefschrittStatusNr AS KeyValue, COALESCE(s.Beschreibung, '') AS Searchvalue1
+SELECT CAST(s.PruefschrittStatusNr AS CHAR) AS KeyValue, COALESCE(s.Bezeichnung, '') AS Bezeichnung, COALESCE(s.Beschreibung, '') AS Searchvalue1
 FROM PruefSchrittStatus s ORDER BY s.PruefschrittStatusNr//
 
 CREATE OR REPLACE PROCEDURE SP_Pruefplan_Liste()
-SELECT COALESCE(p.Bezeichnung, '') AS Bezeichnung, p.PruefplanNr AS KeyValue, COALESCE(p.Pruefgegenstand, '') AS Searchvalue1
+SELECT CAST(p.PruefplanNr AS CHAR) AS KeyValue, COALESCE(p.Bezeichnung, '') AS Bezeichnung, COALESCE(p.Pruefgegenstand, '') AS Searchvalue1
 FROM Pruefplan p WHERE p.Aktiv = 1 ORDER BY Bezeichnung//
 
 -- -------------------------------------------------------------------------------------- documents

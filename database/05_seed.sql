@@ -146,6 +146,12 @@ INSERT INTO spalten (eintragnr, tabelle, tabellenspalte, spalte, Readonly, alsHa
  (10, 'Dokument', 'Filename', 'Datei', 1, 0, 200, 2, 'Dateiname', 1, NOW(), NOW(), 1, 1, ''),
  (11, 'Dokument', 'Aktiv', 'Aktiv', 1, 1, 50, 3, 'Aktives Dokument', 1, NOW(), NOW(), 1, 1, '');
 
+-- FINMA categories (Stammdaten › FINMA-Definitionen, admin menu "FINMA-Kategorien"): Beschreibung = structure number.
+INSERT INTO Kategorie (Kategorienr, parentid, Bezeichnung, Beschreibung, Beschreibung_Lang, aktiv, erstellt_am, mutiert_am, mutierer) VALUES
+ (1, 0, 'Governance', '1', 'Organisation und Verantwortlichkeiten', 1, NOW(), NOW(), 1),
+ (2, 1, 'Interne Kontrolle', '1.1', 'Internes Kontrollsystem', 1, NOW(), NOW(), 1),
+ (3, 0, 'Informatik', '2', 'Informations- und Kommunikationstechnik', 1, NOW(), NOW(), 1);
+
 INSERT INTO ToolTip (ToolTipNr, FormularName, ControlName, ToolTip, Aktiv, Erstellt_am, Mutiert_am, Mutierer) VALUES
  (1, 'Allgemein', 'TSBtnQuit', 'Fenster schliessen', 1, NOW(), NOW(), 1);
 

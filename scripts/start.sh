@@ -4,6 +4,8 @@
 set -e
 top=$(cd "$(dirname "$0")/.." && pwd)
 cd "$top"
+# The program reads and writes dates in the Swiss German form (dd.MM.yyyy).
+export LANG=de_CH.UTF-8
 exe=001_AssetMgmt/src/bin/Debug/net48/AssetMgmt.exe
 [ -f "$exe" ] || dotnet build AssetMgmt.sln -clp:ErrorsOnly -nologo -v q -nodeReuse:false -p:UseSharedCompilation=false
 scripts/services.sh start

@@ -4,6 +4,8 @@
 set -e
 top=$(cd "$(dirname "$0")/.." && pwd)
 cd "$top"
+# The program reads and writes dates in the Swiss German form (dd.MM.yyyy).
+export LANG=de_CH.UTF-8
 dotnet build AssetMgmt.sln -clp:ErrorsOnly -nologo -v q -nodeReuse:false -p:UseSharedCompilation=false
 scripts/services.sh start
 runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')" \

@@ -20,6 +20,6 @@ Module Globals
     Public Versionsdatum As String = IO.File.GetLastWriteTime(Application.ExecutablePath).ToString("dd.MM.yyyy")
 
     Public Function ApplicationPath() As String
-        Return AppDomain.CurrentDomain.BaseDirectory
+        Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
     End Function
 End Module

@@ -420,9 +420,9 @@ Public Class clspruefplan
                     ' keys must therefore stay at or below 100000, or they would be inserted
                     ' again.
                     If dr.Item(0) > 100000 Then
-                        clsDefinition_Pruefplan.iDefinitionNr = dr.Item(1)
-                        clsDefinition_Pruefplan.iPruefplanNr = dr.Item(2)
-                        clsDefinition_Pruefplan.daGueltig_Bis = dr.Item(3)
+                        clsDefinition_Pruefplan.iDefinitionNr = CInt(dr.Item(1))
+                        clsDefinition_Pruefplan.iPruefplanNr = CInt(dr.Item(2))
+                        clsDefinition_Pruefplan.daGueltig_Bis = CDate(dr.Item(3))
                         clsDefinition_Pruefplan.daErstellt_am = Now
                         clsDefinition_Pruefplan.daMutiert_am = Now
                         ' New assignments are always stored as active, whatever column 4 of the
@@ -433,7 +433,7 @@ Public Class clspruefplan
                         clsDefinition_Pruefplan.Insert()
                         conn.CloseConnection(True)
                     Else
-                        clsDefinition_Pruefplan.iDefinition_PruefplanNr = dr.Item(0)
+                        clsDefinition_Pruefplan.iDefinition_PruefplanNr = CInt(dr.Item(0))
                         clsDefinition_Pruefplan.cpMainConnectionProvider = conn
                         clsDefinition_Pruefplan.SelectOne()
 
@@ -445,15 +445,15 @@ Public Class clspruefplan
                         ' but the date written comes from the data row, so both must reflect an
                         ' edit before saving.
                         If ssnd.Tag <> clsDefinition_Pruefplan.bAktiv.Value Or ssnd.Text <> clsDefinition_Pruefplan.daGueltig_Bis.Value Then
-                            clsDefinition_Pruefplan.iDefinition_PruefplanNr = dr.Item(0)
+                            clsDefinition_Pruefplan.iDefinition_PruefplanNr = CInt(dr.Item(0))
                             clsDefinition_Pruefplan.cpMainConnectionProvider = conn
                             clsDefinition_Pruefplan.SelectOne()
-                            clsDefinition_Pruefplan.iDefinitionNr = dr.Item(1)
-                            clsDefinition_Pruefplan.iPruefplanNr = dr.Item(2)
-                            clsDefinition_Pruefplan.daGueltig_Bis = dr.Item(3)
+                            clsDefinition_Pruefplan.iDefinitionNr = CInt(dr.Item(1))
+                            clsDefinition_Pruefplan.iPruefplanNr = CInt(dr.Item(2))
+                            clsDefinition_Pruefplan.daGueltig_Bis = CDate(dr.Item(3))
                             clsDefinition_Pruefplan.daErstellt_am = Now
                             clsDefinition_Pruefplan.daMutiert_am = Now
-                            clsDefinition_Pruefplan.bAktiv = ssnd.Tag
+                            clsDefinition_Pruefplan.bAktiv = CBool(ssnd.Tag)
                             clsDefinition_Pruefplan.iMutierer = clsmitarbeiter.iMitarbeiternr.Value
                             conn.OpenConnection()
                             clsDefinition_Pruefplan.Update()

@@ -38,8 +38,8 @@ Partial Public Class frmISI
         sec.Set_Form_Security(Me)
 
         ' Runs after Set_Form_Security. Users who may not assign a step get no document toolbars
-        ' on any tab.
-        If Not Me.AssessmentZuteilenToolStripMenuItem.Enabled Or Not Me.AssessmentZuteilenToolStripMenuItem.Visible Then
+        ' on any tab. Available, because Visible is False while the context menu is closed.
+        If Not Me.AssessmentZuteilenToolStripMenuItem.Enabled Or Not Me.AssessmentZuteilenToolStripMenuItem.Available Then
             Me.DokumenteAllgemein.Show_Toolbar = False
             Me.DokumenteDefinition.Show_Toolbar = False
             Me.DokumenteFindings.Show_Toolbar = False
@@ -510,8 +510,8 @@ Partial Public Class frmISI
         Me.ZurückweisenToolStripMenuItem.Visible = False
 
         ' Every item is hidden above, and only the matching case shows some again. For statuses 1
-        ' to 3 the current responsible person can edit and forward. For status 5 they can edit and
-        ' reject. Statuses 4 and 6 get no items.
+        ' to 3 the current responsible person can edit and forward. For status 5 they can edit,
+        ' reject and close. Statuses 4 and 6 get no items.
         Select Case Me.TreeUebersicht.SelectedNode.Tag
 
             Case 1, 2, 3
@@ -530,6 +530,7 @@ Partial Public Class frmISI
 
                     Me.BearbeitenToolStripMenuItem.Visible = True
                     Me.ZurückweisenToolStripMenuItem.Visible = True
+                    Me.AbschliessenToolStripMenuItem.Visible = True
 
                 End If
 

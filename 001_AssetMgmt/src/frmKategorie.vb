@@ -73,9 +73,9 @@ Public Class frmKategorie
         Kategorie.sBeschreibung_Lang = txtBeschreibung.Text
         Kategorie.sBezeichnung = txtKategorie.Text
 
-        ' Selecting the category itself keeps the stored parent, so it never becomes its own
-        ' parent.
-        If Kategorienr = TreeKategorie.SelectedNode.Tag Then
+        ' Selecting the category itself, or nothing (new category at top level), keeps the stored
+        ' parent, so it never becomes its own parent.
+        If TreeKategorie.SelectedNode Is Nothing OrElse Kategorienr = TreeKategorie.SelectedNode.Tag Then
 
         Else
             Kategorie.iParentid = CInt(TreeKategorie.SelectedNode.Tag())

@@ -100,7 +100,6 @@ Partial Class frmMain
         Me.StammdatenToolStripMenuItem.Name = "StammdatenToolStripMenuItem"
         Me.StammdatenToolStripMenuItem.Size = New System.Drawing.Size(87, 20)
         Me.StammdatenToolStripMenuItem.Text = "Stammdaten"
-        Me.StammdatenToolStripMenuItem.Visible = False
         'FINMADefinitionenToolStripMenuItem
         Me.FINMADefinitionenToolStripMenuItem.Name = "FINMADefinitionenToolStripMenuItem"
         Me.FINMADefinitionenToolStripMenuItem.Size = New System.Drawing.Size(181, 22)

@@ -109,8 +109,8 @@ Public Class frmNeuerVorgabeEintrag
             vorgabe.Get_Data(Key)
 
             ' The node Tag holds the entry ID, so this stops an entry from being made its own
-            ' parent.
-            If Key = TreeVorgabe.SelectedNode.Tag Then
+            ' parent. A root entry has no parent node selected (chapter-number box disabled).
+            If txtKapitelnr.Enabled AndAlso Key = TreeVorgabe.SelectedNode.Tag Then
                 MsgBox("Das übergeordnete Element ist ungültig. Bitte korrigieren.", vbExclamation)
                 Exit Sub
             End If

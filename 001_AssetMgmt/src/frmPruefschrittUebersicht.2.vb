@@ -458,8 +458,8 @@ Partial Public Class frmPruefschrittUebersicht
         AbschliessenToolStripMenuItem.Visible = False
         ZurückweisenToolStripMenuItem.Visible = False
         ' Menu items depend on the selected status. Statuses 1 to 3 allow edit and forward. Status
-        ' 5 allows edit and reject only for the current responsible person. Statuses 4 and 6 add
-        ' nothing.
+        ' 5 allows edit, reject and close only for the current responsible person. Statuses 4 and 6
+        ' add nothing.
         Select Case TreeUebersicht.SelectedNode.Tag
             Case 1, 2, 3
                 BearbeitenToolStripMenuItem.Visible = True
@@ -470,6 +470,7 @@ Partial Public Class frmPruefschrittUebersicht
                     'Zurückweisen nur wenn Verantwortlicher
                     BearbeitenToolStripMenuItem.Visible = True
                     ZurückweisenToolStripMenuItem.Visible = True
+                    AbschliessenToolStripMenuItem.Visible = True
                 End If
 
             Case 6

@@ -210,7 +210,7 @@ Partial Public Class frmPruefschrittUebersicht
                 Dim clsNotiz As New clsPruefschrittNotiz
                 clsNotiz.Add_New()
                 clsNotiz.sNotiz = _frm.txtNotiz.Text
-                clsNotiz.iPruefschrittnr = C1Daten.Columns("Pruefschrittnr").Value
+                clsNotiz.iPruefschrittnr = CInt(C1Daten.Columns("Pruefschrittnr").Value)
                 clsNotiz.Save_Data()
                 clsNotiz = Nothing
                 'History
@@ -221,7 +221,7 @@ Partial Public Class frmPruefschrittUebersicht
 
                 'Das Assessment zurückweisen,d.h. Status anpassen und neuen Empfänger anpassen
                 Pruefschritt.Get_Data(C1Daten.Columns("Pruefschrittnr").Value)
-                Pruefschritt.iAktueller_Verantwortlicher = _frm.cbboxmitarbeiter.SelectedValue
+                Pruefschritt.iAktueller_Verantwortlicher = CInt(_frm.cbboxmitarbeiter.SelectedValue)
                 Pruefschritt.iStatusnr = 2
                 Pruefschritt.Save_Data()
                 Refresh_All(0)

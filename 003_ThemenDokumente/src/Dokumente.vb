@@ -195,19 +195,8 @@ Public Class Dokumente
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
-        Try
-            ' At this point ConnectionString, Mitarbeiternr and TempFilePath still hold their
-            ' unset field values, so Globals receives Nothing or 0 until the properties are
-            ' assigned.
-            Globals.conn.sConnectionString = Me.ConnectionString
-            Globals.sConnectionString = Me.ConnectionString
-
-        Catch
-
-        End Try
-
-        Globals.Mitarbeiternr = Mitarbeiternr
-        Globals.TmpFilepath = TempFilePath
+        ' Globals (Verbindung, Mitarbeiter, Temp-Ordner) setzen erst die Eigenschaften: ein neues
+        ' Steuerelement lässt die Werte stehen, mit denen die anderen arbeiten.
         ' Set_Editfunctions runs second, so for the three edit menu items its visibility overrides
         ' what Set_ShowToolbar just set.
         Set_ShowToolbar()

@@ -1,7 +1,8 @@
 ' Stand-in for ComponentOne True DBGrid (C1.Win.C1TrueDBGrid), built on the WinForms DataGridView:
 ' binding to a DataTable, a DataSet table or a DataView, the current row (Bookmark) and its column
 ' values, RowColChange, the filter bar (FilterText, FilterChange), value items shown as images or
-' text, AfterColUpdate, cell and scroll tips, delimited export, layout files and a print preview.
+' text, columns shown as check boxes, display column order, AfterColUpdate, cell and scroll tips,
+' delimited export, layout files and a print preview.
 ' The DataGridView runs in virtual mode on a DataView: it reads and writes the cells through this
 ' class, and a new row is added here (AllowAddNew) rather than by the DataGridView's own new row.
 Imports System.IO
@@ -93,6 +94,9 @@ Namespace C1.Win.C1TrueDBGrid
             m_Intern += 1
             Try
                 MyBase.Rows.Clear()
+                ' Mono keeps its first shown column (first_col_index) across new columns; back to the start.
+                HorizontalScrollingOffset = 0
+                GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(Me, 0)
                 MyBase.Columns.Clear()
                 For Each c As C1DataColumn In m_Spalten
                     If c.m_Box IsNot Nothing Then c.m_Box.Dispose()
@@ -118,6 +122,7 @@ Namespace C1.Win.C1TrueDBGrid
                     Next
                     AddHandler v.ListChanged, AddressOf ListeGeaendert
                 End If
+                Splits(0).DisplayColumns.Neu()
                 m_Pos = If(v IsNot Nothing AndAlso v.Count > 0, 0, -1)
                 m_Spalte = -1
             Finally
@@ -233,7 +238,7 @@ Namespace C1.Win.C1TrueDBGrid
         ' Moves the DataGridView's current cell to the current row.
         Private Sub Zeigen()
             If m_Pos < 0 OrElse m_Pos >= MyBase.Rows.Count Then Return
-            Dim gc As DataGridViewColumn = If(CurrentCell IsNot Nothing, MyBase.Columns(CurrentCell.ColumnIndex), MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible))
+            Dim gc As DataGridViewColumn = If(CurrentCell IsNot Nothing, MyBase.Columns(CurrentCell.ColumnIndex), Splits(0).DisplayColumns.Erste())
             If gc Is Nothing OrElse Not gc.Visible Then Return
             m_Intern += 1
             Try
@@ -470,6 +475,30 @@ Namespace C1.Win.C1TrueDBGrid
         End Sub
 
         ' A layout file holds one line per column: name, caption, width, visible.
+        ' Shows a column as check boxes (ValueItems.Presentation = CheckBox): a check box column with
+        ' the same caption, width, style and place takes the place of the text column.
+        Friend Sub AlsHaken(c As C1DataColumn)
+            If TypeOf c.m_Spalte Is DataGridViewCheckBoxColumn Then Return
+            Dim alt As DataGridViewColumn = c.m_Spalte
+            Dim neu As New DataGridViewCheckBoxColumn With {.Name = alt.Name, .HeaderText = alt.HeaderText, .ValueType = alt.ValueType, .SortMode = alt.SortMode,
+                .Width = alt.Width, .Visible = alt.Visible, .ReadOnly = alt.ReadOnly, .DefaultCellStyle = alt.DefaultCellStyle}
+            If alt.ValueType IsNot GetType(Boolean) Then
+                neu.TrueValue = Convert.ChangeType(1, alt.ValueType)
+                neu.FalseValue = Convert.ChangeType(0, alt.ValueType)
+            End If
+            Dim i As Integer = alt.Index
+            m_Intern += 1
+            Try
+                MyBase.Columns.RemoveAt(i)
+                MyBase.Columns.Insert(i, neu)
+            Finally
+                m_Intern -= 1
+            End Try
+            c.m_Spalte = neu
+            c.m_Anzeige.m_Spalte = neu
+            Splits(0).DisplayColumns.Ordnen()
+        End Sub
+
         Public Sub SaveLayout(sDatei As String)
             File.WriteAllLines(sDatei, m_Spalten.Select(Function(c) String.Join(vbTab, c.DataField, c.Caption, c.m_Spalte.Width, c.m_Spalte.Visible)))
         End Sub
@@ -500,14 +529,15 @@ Namespace C1.Win.C1TrueDBGrid
     Public Class C1DataColumn
         Private ReadOnly m_Grid As C1TrueDBGrid
         Private ReadOnly m_Feld As DataColumn
-        Friend ReadOnly m_Spalte As DataGridViewColumn
+        Friend m_Spalte As DataGridViewColumn
         Friend m_Box As TextBox
         Friend m_Filter As String = ""
         Friend ReadOnly m_Anzeige As C1DisplayColumn
 
-        Public ReadOnly Property ValueItems As New ValueItems
+        Public ReadOnly Property ValueItems As ValueItems
 
         Friend Sub New(grid As C1TrueDBGrid, feld As DataColumn, spalte As DataGridViewColumn)
+            ValueItems = New ValueItems(Sub() grid.AlsHaken(Me))
             m_Grid = grid
             m_Feld = feld
             m_Spalte = spalte
@@ -579,18 +609,62 @@ Namespace C1.Win.C1TrueDBGrid
         End Property
     End Class
 
+    ' The columns in display order: after a new binding in the order of the data columns; RemoveAt
+    ' and Insert move a column (the DataGridView's DisplayIndex follows).
     Public Class C1DisplayColumnCollection
         Private ReadOnly m_Spalten As C1DataColumnCollection
+        Private ReadOnly m_Reihe As New List(Of C1DisplayColumn)
 
         Friend Sub New(spalten As C1DataColumnCollection)
             m_Spalten = spalten
         End Sub
 
+        ' The first visible column in display order (Mono's GetFirstColumn gives none).
+        Friend Function Erste() As DataGridViewColumn
+            Dim dc As C1DisplayColumn = m_Reihe.Find(Function(d) d.m_Spalte.Visible)
+            Return If(dc Is Nothing, Nothing, dc.m_Spalte)
+        End Function
+
+        Friend Sub Neu()
+            m_Reihe.Clear()
+            m_Reihe.AddRange(m_Spalten.Select(Function(c) c.m_Anzeige))
+        End Sub
+
         Default Public ReadOnly Property Item(index As Integer) As C1DisplayColumn
             Get
-                Return m_Spalten(index).m_Anzeige
+                Return m_Reihe(index)
             End Get
         End Property
+
+        Default Public ReadOnly Property Item(col As C1DataColumn) As C1DisplayColumn
+            Get
+                Return col.m_Anzeige
+            End Get
+        End Property
+
+        Public Function IndexOf(dc As C1DisplayColumn) As Integer
+            Return m_Reihe.IndexOf(dc)
+        End Function
+
+        Public Sub RemoveAt(index As Integer)
+            m_Reihe.RemoveAt(index)
+        End Sub
+
+        Public Sub Insert(index As Integer, dc As C1DisplayColumn)
+            m_Reihe.Insert(index, dc)
+            Ordnen()
+        End Sub
+
+        ' Moves each column in turn to the end. Mono's DataGridView renumbers after each change and
+        ' on equal DisplayIndex puts the lower column number first, so a column that stays ahead of
+        ' the last one gets n.
+        Friend Sub Ordnen()
+            Dim n As Integer = m_Reihe.Count
+            For Each dc As C1DisplayColumn In m_Reihe
+                dc.m_Spalte.DisplayIndex = n - 1
+                If dc.m_Spalte.DisplayIndex <> n - 1 Then dc.m_Spalte.DisplayIndex = n
+            Next
+        End Sub
 
         Default Public ReadOnly Property Item(sName As String) As C1DisplayColumn
             Get
@@ -600,14 +674,14 @@ Namespace C1.Win.C1TrueDBGrid
 
         Public ReadOnly Property Count As Integer
             Get
-                Return m_Spalten.Count
+                Return m_Reihe.Count
             End Get
         End Property
     End Class
 
     Public Class C1DisplayColumn
         Private ReadOnly m_Grid As C1TrueDBGrid
-        Private ReadOnly m_Spalte As DataGridViewColumn
+        Friend m_Spalte As DataGridViewColumn
 
         Friend Sub New(grid As C1TrueDBGrid, spalte As DataGridViewColumn)
             m_Grid = grid
@@ -625,6 +699,15 @@ Namespace C1.Win.C1TrueDBGrid
             Set(value As Integer)
                 m_Spalte.Visible = value >= m_Spalte.MinimumWidth
                 If m_Spalte.Visible Then m_Spalte.Width = value
+            End Set
+        End Property
+
+        Public Property Visible As Boolean
+            Get
+                Return m_Spalte.Visible
+            End Get
+            Set(value As Boolean)
+                m_Spalte.Visible = value
             End Set
         End Property
 
@@ -680,8 +763,25 @@ Namespace C1.Win.C1TrueDBGrid
     End Class
 
     Public Class ValueItems
+        Private ReadOnly m_AlsHaken As Action
+        Private m_Darstellung As PresentationEnum
+
+        Friend Sub New(alsHaken As Action)
+            m_AlsHaken = alsHaken
+        End Sub
+
         Public ReadOnly Property Values As New List(Of ValueItem)
         Public Property Translate As Boolean
+
+        Public Property Presentation As PresentationEnum
+            Get
+                Return m_Darstellung
+            End Get
+            Set(value As PresentationEnum)
+                m_Darstellung = value
+                If value = PresentationEnum.CheckBox Then m_AlsHaken()
+            End Set
+        End Property
 
         ' What a cell value is shown as, Nothing when it is not translated.
         Friend Function Anzeige(v As Object) As Object
@@ -775,6 +875,11 @@ Namespace C1.Win.C1TrueDBGrid
     Public Enum AlignHorzEnum
         General
         Center
+    End Enum
+
+    Public Enum PresentationEnum
+        Normal
+        CheckBox = 5
     End Enum
 
     Public Enum CellTipEnum

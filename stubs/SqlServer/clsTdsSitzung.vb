@@ -6,7 +6,7 @@ Imports System.Text.RegularExpressions
 
 Partial Friend Class clsTdsSitzung
     Private Shared ReadOnly s_rxOptionen As New Regex("\bSET\s+(FMTONLY|NO_BROWSETABLE)\s+(ON|OFF)\b\s*;?", RegexOptions.IgnoreCase)
-    Private Shared ReadOnly s_rxTsql As New Regex("'(?:[^']|'')*'|(?:\[dbo\]|\bdbo)\.|\[([^\]]*)\]", RegexOptions.IgnoreCase)
+    Private Shared ReadOnly s_rxTsql As New Regex("\bconvert\s*\(\s*datetime\s*,\s*('(?:[^']|'')*')\s*,\s*104\s*\)|'(?:[^']|'')*'|(?:\[dbo\]|\bdbo)\.|\[([^\]]*)\]", RegexOptions.IgnoreCase)
 
     Private ReadOnly m_oClient As TcpClient
     Private ReadOnly m_oStrom As NetworkStream
@@ -218,9 +218,11 @@ Partial Friend Class clsTdsSitzung
         End Try
     End Function
 
-    ' T-SQL names into MariaDB's: [x] becomes `x`, dbo. is dropped; string literals keep their backslashes.
+    ' T-SQL into MariaDB's form: [x] becomes `x`, dbo. is dropped, convert(datetime,'dd.mm.yyyy hh:mm:ss',104)
+    ' becomes STR_TO_DATE; string literals keep their backslashes.
     Private Shared Function Uebersetze(sSql As String) As String
-        Return s_rxTsql.Replace(sSql, Function(m) If(m.Value.StartsWith("'"), m.Value.Replace("\", "\\"),
-                                                    If(m.Groups(1).Success, "`" & m.Groups(1).Value & "`", "")))
+        Return s_rxTsql.Replace(sSql, Function(m) If(m.Groups(1).Success, "STR_TO_DATE(" & m.Groups(1).Value.Replace("\", "\\") & ",'%d.%m.%Y %H:%i:%s')",
+                                                    If(m.Value.StartsWith("'"), m.Value.Replace("\", "\\"),
+                                                    If(m.Groups(2).Success, "`" & m.Groups(2).Value & "`", ""))))
     End Function
 End Class

@@ -67,9 +67,8 @@ Public Class clsKey_tabelle
             m_iRowsAffected = com.ExecuteNonQuery()
 
             ' The procedure fills @ikeynr with the new row's key, and it is copied back here so
-            ' that Update and Delete can use it next. A DBNull in the output makes this cast
-            ' throw, which surfaces as an Insert error.
-            m_iKeynr = CType(com.Parameters("@ikeynr").Value, Int32) 
+            ' that Update and Delete can use it next.
+            m_iKeynr = CType(com.Parameters("@ikeynr").Value, SqlInt32) 
             m_iErrorCode = com.Parameters("@iErrorCode").Value 
             If (m_iErrorCode.Equals(New SqlInt32(0)) = False) Then
                 ' This throw is caught just below and wrapped again, so callers see the

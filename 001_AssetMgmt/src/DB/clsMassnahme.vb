@@ -88,10 +88,8 @@ Namespace db
                 'OutputParameter haben keinen Wert, bevor Stored Procedure ausgeführt wurde.
                 'Daher Abfrage erst nach Ausführung.
                 m_iRowsAffected = c.ExecuteNonQuery()
-                ' The identity value exists only after ExecuteNonQuery. The procedure must always
-                ' set @iMassnahmeNr; if it comes back NULL, the conversion fails and Insert throws
-                ' instead of returning.
-                m_iMassnahmeNr = New SqlInt32(CInt(c.Parameters("@iMassnahmeNr").Value))
+                ' The identity value exists only after ExecuteNonQuery.
+                m_iMassnahmeNr = CType(c.Parameters("@iMassnahmeNr").Value, SqlInt32)
                 ' This cast expects a SqlInt32 back, the same type the parameter was created with.
                 ' A NULL error code cannot be converted to Integer, so the procedure must always
                 ' set it, even on success.

@@ -213,7 +213,7 @@ Namespace DB
 
                 m_iRowsAffected = scmCommand.ExecuteNonQuery()
 
-                m_iMeldungstextnr = CInt(scmCommand.Parameters("@imeldungstextnr").Value)
+                m_iMeldungstextnr = scmCommand.Parameters("@imeldungstextnr").Value
 
                 If Not m_iErrorCode.Equals(New SqlTypes.SqlInt32(0)) Then
                     Throw New Exception("Stored Procedure 'pr_meldungstexte_DeleteAllWmeldungstextnrLogic' reported the ErrorCode: " & m_iErrorCode.ToString)
@@ -254,7 +254,7 @@ Namespace DB
 
                 m_iRowsAffected = scmCommand.ExecuteNonQuery()
 
-                m_iSprache = CInt(scmCommand.Parameters("@isprache").Value)
+                m_iSprache = scmCommand.Parameters("@isprache").Value
 
                 If Not m_iErrorCode.Equals(New SqlTypes.SqlInt32(0)) Then
                     Throw New Exception("Stored Procedure 'pr_meldungstexte_DeleteAllWspracheLogic' reported the ErrorCode: " & m_iErrorCode.ToString)

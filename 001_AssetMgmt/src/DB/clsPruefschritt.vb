@@ -63,10 +63,9 @@ Public Class clsPruefschritt
             End If
 
             Me.m_iRowsAffected = scmInsertCommand.ExecuteNonQuery
-            ' The procedure has to set @iPruefschrittNr, since the value is cast straight to
-            ' Integer with no DBNull branch. Storing it in m_iPruefschrittNr lets Update, Delete
+            ' Storing the new key in m_iPruefschrittNr lets Update, Delete
             ' and SelectOne work on the new row right after Insert.
-            Me.m_iPruefschrittNr = CType(scmInsertCommand.Parameters("@iPruefschrittNr").Value, Integer)
+            Me.m_iPruefschrittNr = CType(scmInsertCommand.Parameters("@iPruefschrittNr").Value, SqlInt32)
             ' The parameter was created with a SqlInt32 value, so SqlClient hands the output back
             ' as SqlInt32. It is unwrapped to Integer here and stored in the SqlInt32 field.
             Me.m_iErrorCode = CType(CType(scmInsertCommand.Parameters("@iErrorCode").Value, SqlInt32), Integer)

@@ -2,7 +2,7 @@ Imports C1.Win.C1TrueDBGrid
 
 Namespace Utils
 ''' <summary>
-''' Spaltentitel, Breite, Sichtbarkeit (aktiv), Readonly und Zahlenformat der Grid-Spalten aus der Tabelle
+''' Spaltentitel, Breite, Reihenfolge, Sichtbarkeit (aktiv), Readonly, Haken und Zahlenformat der Grid-Spalten aus der Tabelle
 ''' spalten (Schlüssel tabelle + tabellenspalte); die Zeilen werden einmal in Globals.Spaltendaten geladen.
 ''' Dieselbe Datei wird in AssetMgmt und ThemenDokumente übersetzt.
 ''' </summary>
@@ -41,18 +41,25 @@ Public Class Tabellenspalte
 
     'daten: die gebundene Tabelle (die Spalten werden über das Grid angesprochen); bTitel: von allen Aufrufern True
     Public Sub Spaltentitel_aktualisieren(ByVal grid As C1TrueDBGrid, ByVal tabelle As String, ByVal daten As DataTable, Optional ByVal bTitel As Boolean = True)
+        Dim reihe As New SortedList(Of Integer, C1DisplayColumn)
         For i As Integer = 0 To grid.Columns.Count - 1
             Dim r As DataRow = Get_Zeile(tabelle, grid.Columns(i).DataField)
             If r Is Nothing Then Continue For
+            Dim dc As C1DisplayColumn = grid.Splits(0).DisplayColumns(grid.Columns(i))
             If Not IsDBNull(r("spalte")) Then grid.Columns(i).Caption = r("spalte")
             If Not IsDBNull(r("NumberFormat")) Then grid.Columns(i).NumberFormat = r("NumberFormat")
-            grid.Splits(0).DisplayColumns(i).Locked = CBool(r("Readonly"))
-            'Breite 0 blendet die Spalte aus
-            If Not CBool(r("aktiv")) Then
-                grid.Splits(0).DisplayColumns(i).Width = 0
-            ElseIf Not IsDBNull(r("Breite")) Then
-                grid.Splits(0).DisplayColumns(i).Width = r("Breite")
-            End If
+            If Not IsDBNull(r("alsHacken")) AndAlso CBool(r("alsHacken")) Then grid.Columns(i).ValueItems.Presentation = PresentationEnum.CheckBox
+            dc.Locked = CBool(r("Readonly"))
+            dc.Visible = CBool(r("aktiv"))
+            If Not IsDBNull(r("Breite")) AndAlso dc.Visible Then dc.Width = r("Breite")
+            If Not IsDBNull(r("Reihenfolge")) AndAlso Not reihe.ContainsKey(r("Reihenfolge")) Then reihe.Add(r("Reihenfolge"), dc)
+        Next
+        'Spalten mit Reihenfolge kommen in dieser Folge nach vorn
+        Dim k As Integer = 0
+        For Each dc As C1DisplayColumn In reihe.Values
+            grid.Splits(0).DisplayColumns.RemoveAt(grid.Splits(0).DisplayColumns.IndexOf(dc))
+            grid.Splits(0).DisplayColumns.Insert(k, dc)
+            k += 1
         Next
     End Sub
 

@@ -409,7 +409,7 @@ Namespace Utils
                 Contents = DataRow(3)
 
                 Dim size As Int64 = UBound(Contents)
-                Dim BinFile As New FileStream(sFilename, FileMode.OpenOrCreate, FileAccess.Write)
+                Dim BinFile As New FileStream(sFilename, FileMode.Create, FileAccess.Write)
                 BinFile.Write(Contents, 0, size)
                 BinFile.Close()
                 BinFile = Nothing

@@ -197,7 +197,7 @@ Public Class MyDocMgmt
                     ' Only the file name part of column 6 is kept, so documents with the same name
                     ' share one temporary path.
                     TmpFilepath = TmpFilepath + Path.GetFileName(CStr(dr.Item(6)))
-                    Dim fs As New FileStream(TmpFilepath, FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim fs As New FileStream(TmpFilepath, FileMode.Create, FileAccess.Write)
                     fs.Write(tmpdoc, 0, b)
                     fs.Close()
                     fs = Nothing
