@@ -155,6 +155,13 @@ INSERT INTO Kategorie (Kategorienr, parentid, Bezeichnung, Beschreibung, Beschre
 INSERT INTO ToolTip (ToolTipNr, FormularName, ControlName, ToolTip, Aktiv, Erstellt_am, Mutiert_am, Mutierer) VALUES
  (1, 'Allgemein', 'TSBtnQuit', 'Fenster schliessen', 1, NOW(), NOW(), 1);
 
+-- One requirement (Vorgabe) with an entry and a definition: the Vorgaben window selects the first root node.
+INSERT INTO Vorgabe VALUES
+ (1, 0, 'ISMS', 'Informationssicherheit', '1', 'ISMS', '', '', 1, NOW(), NOW(), 1, '2099-12-31'),
+ (2, 1, 'Zugriffe', 'Zugriffsschutz', '1.1', 'Zugriffe', '', '', 1, NOW(), NOW(), 1, '2099-12-31');
+INSERT INTO VorgabeDefinition VALUES
+ (1, 2, 'Berechtigungen prüfen', 'Berechtigungen werden jährlich geprüft.', '', '2099-12-31', 1, NOW(), NOW(), 1);
+
 -- Key counters (sp_get_dbkey): one per table, above the seeded keys. Vorgabe and VorgabeDefinition both
 -- draw definition keys, so they get separate ranges.
 INSERT INTO key_tabelle (beschreibung, key_wert, mandantnr, aktiv, erstellt_am, mutiert_am, mutierer)
