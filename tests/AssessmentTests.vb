@@ -365,6 +365,9 @@ Public Class AssessmentTests
         Using frm As New frmPruefschrittUebersicht
             frm.Show()
             Waehle(frm.TreeUebersicht, frm.C1Daten, 5, nr)
+            ' im Status 5 bietet das Kontextmenü dem aktuellen Verantwortlichen Zurückweisen und Abschliessen an
+            frm.GetType.GetMethod("ctxMenuPruefschritt_Opening", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm, New ComponentModel.CancelEventArgs})
+            Assert.True(frm.ZurückweisenToolStripMenuItem.Available And frm.AbschliessenToolStripMenuItem.Available)
             Dialoge(Sub(f)
                         Assert.False(DirectCast(f, frmWeitergabe).cbboxmitarbeiter.Enabled)
                         Weitergabe(0, "nachbessern")(f)
