@@ -5,21 +5,12 @@ Imports AssetMgmt
 Public Class AdminTests
 
     Private Shared Sub Anmelden()
-        Dim sPort = Environment.GetEnvironmentVariable("ASSETMGMT_SQL_PORT")
-        If Not String.IsNullOrEmpty(sPort) Then Globals.sConnectionString = Globals.sConnectionString.Replace(",1433;", "," & sPort & ";")
         Globals.clsmitarbeiter.iMitarbeiternr = 1
         Globals.clsmitarbeiter.cpMainConnectionProvider = Globals.conn
         Globals.conn.OpenConnection()
         Globals.clsmitarbeiter.SelectOne()
         Globals.conn.CloseConnection(True)
     End Sub
-
-    Private Shared Function Wert(sql As String) As Object
-        Using con As New SqlClient.SqlConnection(Globals.sConnectionString), cmd As New SqlClient.SqlCommand(sql, con)
-            con.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
     Private Shared Function Aufruf(o As Object, name As String, ParamArray args() As Object) As Object
         Return o.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(o, args)

@@ -39,13 +39,6 @@ Public Class AssessmentTests
         End Using
     End Function
 
-    Private Shared Function Wert(sql As String) As Object
-        Using con As New SqlClient.SqlConnection(Globals.sConnectionString)
-            con.Open()
-            Return New SqlClient.SqlCommand(sql, con).ExecuteScalar()
-        End Using
-    End Function
-
     ' Beantwortet die nächsten modalen Dialoge der Reihe nach (Meldungen, frmLogin, frmWeitergabe ...);
     ' unerwartete schliesst es, damit kein Test hängen bleibt.
     Private Shared s_timer As Timer

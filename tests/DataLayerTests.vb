@@ -6,8 +6,6 @@ Imports System.Reflection
 Public Class DataLayerTests
 
     Shared Sub New()
-        Dim sPort = Environment.GetEnvironmentVariable("ASSETMGMT_SQL_PORT")
-        If Not String.IsNullOrEmpty(sPort) Then AssetMgmt.Globals.sConnectionString = AssetMgmt.Globals.sConnectionString.Replace(",1433;", "," & sPort & ";")
         Dim s = AssetMgmt.Globals.sConnectionString
         AssetMgmt.Globals.conn.sConnectionString = s
         _FRReporting.Globals.sConnectionString = s : _FRReporting.Globals.conn.sConnectionString = s

@@ -8,8 +8,6 @@ Public Class DocumentTests
     Private ReadOnly m_iBesitzer As Integer = New Random().Next(100000000, 999999999)
 
     Private Function Steuerelement(iDoktype As Integer, Optional iThemaNr As Integer = 0) As Dokumente
-        Dim sPort = Environment.GetEnvironmentVariable("ASSETMGMT_SQL_PORT")
-        If Not String.IsNullOrEmpty(sPort) Then AssetMgmt.Globals.sConnectionString = AssetMgmt.Globals.sConnectionString.Replace(",1433;", "," & sPort & ";")
         IO.Directory.CreateDirectory(s_sTemp)
         ' wie der Designer von 001 ...
         Dim d As New Dokumente With {.ConnectionString = Nothing, .Doktype = 0, .Mitarbeiternr = 0, .Pruefschrittnr = 0, .TempFilePath = Nothing, .ThemaNr = 0}

@@ -11,8 +11,6 @@ Public Class PlanTests
     ' Das Programm rechnet mit deutschem (Schweizer) Datumsformat ("31.12.2099").
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-CH")
-        Dim sPort = Environment.GetEnvironmentVariable("ASSETMGMT_SQL_PORT")
-        If Not String.IsNullOrEmpty(sPort) Then Globals.sConnectionString = Globals.sConnectionString.Replace(",1433;", "," & sPort & ";")
         Globals.conn.sConnectionString = Globals.sConnectionString
         Globals.clsmitarbeiter.iMitarbeiternr = 1
         Globals.clsapplication.iApplikationsnr = 1
@@ -55,13 +53,6 @@ Public Class PlanTests
             t.Dispose()
         End Try
     End Sub
-
-    Private Shared Function Wert(sSql As String) As Object
-        Using con As New SqlConnection(Globals.sConnectionString)
-            con.Open()
-            Return New SqlCommand(sSql, con).ExecuteScalar()
-        End Using
-    End Function
 
     Private Shared Function Offen(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T).Last

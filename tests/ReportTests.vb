@@ -10,8 +10,6 @@ Public Class ReportTests
     Private m_fr As New _FRReporting._FRReporting
 
     Private Function Anmelden() As Form
-        Dim sPort = Environment.GetEnvironmentVariable("ASSETMGMT_SQL_PORT")
-        If Not String.IsNullOrEmpty(sPort) Then AssetMgmt.Globals.sConnectionString = AssetMgmt.Globals.sConnectionString.Replace(",1433;", "," & sPort & ";")
         AssetMgmt.Globals.conn.sConnectionString = AssetMgmt.Globals.sConnectionString
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-CH")
         AssetMgmt.Globals.clsmitarbeiter.iMitarbeiternr = 1

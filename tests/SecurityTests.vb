@@ -14,8 +14,6 @@ Public Class SecurityTests
 
     <Fact>
     Public Sub Set_Form_Security_wendet_Rollenrechte_an()
-        Dim sPort = Environment.GetEnvironmentVariable("ASSETMGMT_SQL_PORT")
-        If Not String.IsNullOrEmpty(sPort) Then AssetMgmt.Globals.sConnectionString = AssetMgmt.Globals.sConnectionString.Replace(",1433;", "," & sPort & ";")
         ' Mitarbeiter 2 hat nur Rolle 2, Mitarbeiter 1 auch Rolle 1 (Administrator, ohne Einschränkung)
         For Each nr In {2, 1}
             AssetMgmt.Globals.clsmitarbeiter.iMitarbeiternr = nr
