@@ -128,7 +128,7 @@ INSERT INTO sysadminfunktion (sysadminfnktnr, bezeichnung, ParentID, Sort, Image
  (20, 'Rollen - Sicherheitsobjekte', 14, 20, 3, 3, 20, 20, 1000, 650, '', 1, 1, 1, NOW(), NOW(), 1,
   'rolle,SecurityObject,Rolle_SecurityObject', 'frmVerbindungEditor;rollenr,securityobjectnr'),
  (21, 'Tooltips', 1, 21, 3, 3, 20, 20, 500, 300, '', 1, 1, 1, NOW(), NOW(), 1, 'ToolTip', 'FrmToolTipEditor'),
- (22, 'FINMA-Kategorien', 1, 22, 3, 3, 20, 20, 900, 600, '', 1, 1, 1, NOW(), NOW(), 1, 'Kategorie', 'frmKategorie');
+ (22, 'FINMA-Kategorien', 1, 22, 3, 3, 20, 20, 900, 680, '', 1, 1, 1, NOW(), NOW(), 1, 'Kategorie', 'frmKategorie');
 INSERT INTO rolle_sysadminfunktion (rolle_sysadminfnktnr, aktiv, erstellt_am, mutiert_am, mutierer, sysadminfnktnr, rollenr, mandant)
 SELECT sysadminfnktnr, 1, NOW(), NOW(), 1, sysadminfnktnr, 1, 1 FROM sysadminfunktion;
 

@@ -16,7 +16,7 @@ load_db() {
     GRANT ALL ON *.* TO 'assetmgmt'@'127.0.0.1'; FLUSH PRIVILEGES;"
   for f in "$top"/database/*.sql; do
     [ -e "$f" ] || continue
-    mysql_root assetmgmt < "$f" || { echo "database/: $(basename "$f") failed" >&2; exit 1; }
+    mysql_root --default-character-set=utf8mb4 assetmgmt < "$f" || { echo "database/: $(basename "$f") failed" >&2; exit 1; }
   done
 }
 

@@ -164,6 +164,18 @@ Public Class AssessmentTests
         frm.NeuAnmeldenToolStripMenuItem.PerformClick()
         Assert.Equal(2, Globals.clsmitarbeiter.iMitarbeiternr.Value)
         Assert.False(frm.SystemAdministrationToolStripMenuItem.Available)
+        ' wieder als Administrator, über Datei › Neu anmelden eines Kindfensters: was Mitarbeiter 2
+        ' ausgeblendet war, kommt zurück
+        Dialoge(Sub(f)
+                    DirectCast(f, frmLogin).cbMitarbeiter.SelectedValue = 1
+                    DirectCast(f, frmLogin).btnAnmelden.PerformClick()
+                End Sub)
+        Dim kind As New frmMassnahmenuebersicht With {.MdiParent = frm}
+        kind.Show()
+        kind.NeuAnmeldenToolStripMenuItem.PerformClick()
+        Assert.Equal(1, Globals.clsmitarbeiter.iMitarbeiternr.Value)
+        Assert.True(frm.SystemAdministrationToolStripMenuItem.Available)
+        Assert.True(frm.ObjektListerToolStripMenuItem.Available)
         frm.BeendenToolStripMenuItem.PerformClick()
         Assert.True(frm.IsDisposed)
         Dialoge(Sub(f) DirectCast(f, frmLogin).btnAnmelden.PerformClick())
@@ -215,6 +227,7 @@ Public Class AssessmentTests
             Waehle(frm.TreeUebersicht, frm.C1Daten, 1, nr2)
             ' Massnahmen-Baum: offene Massnahmen des Mitarbeiters mit ihrem Prüfschritt
             frm.TreeMassnahmen.SelectedNode = frm.TreeMassnahmen.Nodes(0)
+            Assert.Matches("^Überfällige Massnahmen \(\d+\)$", frm.TreeMassnahmen.Nodes(2).Text)
             Assert.Contains(nr.ToString, Enumerable.Range(0, frm.C1Daten.Splits(0).Rows.Count).Select(Function(i) frm.C1Daten.Columns("Pruefschrittnr").CellText(i)))
         End Using
     End Sub

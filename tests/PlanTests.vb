@@ -177,12 +177,15 @@ Public Class PlanTests
             Assert.Equal(1, e2.TreeZuordnung.Nodes.Count)
             e2.txtBeschreibung.Text = "neu"
             K(e2, "btnSave_Click")
-            e2.Close()
+            ' Datei › Beenden schliesst das Fenster
+            e2.BeendenToolStripMenuItem.PerformClick()
+            Assert.True(e2.IsDisposed)
             Assert.Equal("neu", Wert("SELECT Beschreibung FROM Massnahmeplan WHERE MassnahmeplanNr = " & iPlan))
             K(l, "VorgabeAnzeigenToolStripMenuItem_Click")
             Dim v = Offen(Of frmVorgabe)()
             Assert.Equal(m_sName, Trim(v.TreeVorgabe.Nodes(0).Text))
-            v.Close()
+            v.BeendenToolStripMenuItem.PerformClick()
+            Assert.True(v.IsDisposed)
             Dialog(Sub() K(l, "MassnahmeGenerierenToolStripMenuItem_Click"))
             Assert.Equal(1L, CLng(Wert("SELECT COUNT(*) FROM Massnahme WHERE Massnahmeplannr = " & iPlan)))
             d.TreeZuordnung.SelectedNode = d.TreeZuordnung.Nodes(0)
@@ -192,6 +195,8 @@ Public Class PlanTests
             d.Close()
             Dialog(Sub() K(l, "TSBtnDelete_Click"))
             Assert.Equal(0L, CLng(Wert("SELECT Aktiv FROM Massnahmeplan WHERE MassnahmeplanNr = " & iPlan)))
+            l.BeendenToolStripMenuItem.PerformClick()
+            Assert.True(l.IsDisposed)
         End Using
     End Sub
 
@@ -250,11 +255,14 @@ Public Class PlanTests
             K(l, "AnzeigenToolStripMenuItem_Click")
             b = Offen(Of MassnahmeDetailBearbeitung)()
             Assert.True(b.txtBeschreibung.ReadOnly OrElse Not b.txtBeschreibung.Enabled)
-            b.Close()
+            b.BeendenToolStripMenuItem.PerformClick()
+            Assert.True(b.IsDisposed)
             ' Abschliessen: Status 5
             Assert.True(Zeile(l, 2, iNr))
             Dialog(Sub() K(l, "AbschliessenToolStripMenuItem_Click"), AddressOf Weitergabe)
             Assert.Equal(5, CInt(Wert("SELECT StatusNr" & sMassnahme)))
+            l.BeendenToolStripMenuItem.PerformClick()
+            Assert.True(l.IsDisposed)
         End Using
     End Sub
 
@@ -317,6 +325,8 @@ Public Class PlanTests
             Assert.Equal(1, f.TreeVorgabe.Nodes.Count)
             Dialog(Sub() K(f, "TsBtnDeleteStruktur_Click"))
             Assert.Equal(0, CInt(Wert("SELECT Aktiv FROM Vorgabe WHERE VorgabeID = " & iEintrag)))
+            f.BeendenToolStripMenuItem.PerformClick()
+            Assert.True(f.IsDisposed)
         End Using
     End Sub
 

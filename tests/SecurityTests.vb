@@ -14,15 +14,16 @@ Public Class SecurityTests
 
     <Fact>
     Public Sub Set_Form_Security_wendet_Rollenrechte_an()
-        ' Mitarbeiter 2 hat nur Rolle 2, Mitarbeiter 1 auch Rolle 1 (Administrator, ohne Einschränkung)
-        For Each nr In {2, 1}
-            AssetMgmt.Globals.clsmitarbeiter.iMitarbeiternr = nr
-            Using f = Vorgabe()
-                Dim sec As New AssetMgmt.Utils.MySecurity
+        ' Mitarbeiter 2 hat nur Rolle 2, Mitarbeiter 1 auch Rolle 1 (Administrator, ohne Einschränkung);
+        ' ein neuer Aufruf auf demselben Formular (Neu anmelden) wendet die Rechte des neuen Mitarbeiters an
+        Using f = Vorgabe()
+            Dim sec As New AssetMgmt.Utils.MySecurity
+            For Each nr In {2, 1}
+                AssetMgmt.Globals.clsmitarbeiter.iMitarbeiternr = nr
                 sec.Set_Form_Security(f)
                 Assert.Equal(nr = 1, f.Controls("ToolStripStruktur").Visible)
                 Assert.Equal(nr = 1, f.Controls("TreeVorgabe").ContextMenuStrip.Items(0).Enabled)
-            End Using
-        Next
+            Next
+        End Using
     End Sub
 End Class

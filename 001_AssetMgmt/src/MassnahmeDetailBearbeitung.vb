@@ -278,8 +278,12 @@ Public Class MassnahmeDetailBearbeitung
         evh.PruefplanResultat_Save(Handler, Massnahmenr)
 
     End Sub
-    Private Sub TSBtnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnQuit.Click
+    Private Sub TSBtnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnQuit.Click, BeendenToolStripMenuItem.Click
         Me.Close()
+    End Sub
+
+    Private Sub NeuAnmeldenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NeuAnmeldenToolStripMenuItem.Click
+        CType(MdiParent, frmMain).NeuAnmeldenToolStripMenuItem.PerformClick()
     End Sub
 
     Private Sub btnPruefungabgeschlossen_Click(sender As Object, e As EventArgs) Handles btnPruefungabgeschlossen.Click

@@ -165,9 +165,13 @@ Public Class frmMassnahmenuebersicht
         End Try
     End Sub
 
-    Private Sub TSBtnQuit_Click(sender As Object, e As EventArgs) Handles TSBtnQuit.Click
+    Private Sub TSBtnQuit_Click(sender As Object, e As EventArgs) Handles TSBtnQuit.Click, BeendenToolStripMenuItem.Click
         Me.Close()
 
+    End Sub
+
+    Private Sub NeuAnmeldenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeuAnmeldenToolStripMenuItem.Click
+        CType(MdiParent, frmMain).NeuAnmeldenToolStripMenuItem.PerformClick()
     End Sub
 
     Private Sub WeiterleitenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles WeiterleitenToolStripMenuItem.Click

@@ -501,7 +501,7 @@ Partial Class frmMassnahmeplan
         '
         'txtZeitpunkt
         '
-        Me.txtZeitpunkt.Location = New System.Drawing.Point(106, 204)
+        Me.txtZeitpunkt.Location = New System.Drawing.Point(106, 178)
         Me.txtZeitpunkt.Name = "txtZeitpunkt"
         Me.txtZeitpunkt.ReadOnly = True
         Me.txtZeitpunkt.Size = New System.Drawing.Size(82, 20)
@@ -535,7 +535,7 @@ Partial Class frmMassnahmeplan
         '
         'txtPrioritaet
         '
-        Me.txtPrioritaet.Location = New System.Drawing.Point(106, 178)
+        Me.txtPrioritaet.Location = New System.Drawing.Point(106, 204)
         Me.txtPrioritaet.Name = "txtPrioritaet"
         Me.txtPrioritaet.ReadOnly = True
         Me.txtPrioritaet.Size = New System.Drawing.Size(82, 20)

@@ -375,8 +375,12 @@ skipadd:
 
 #End Region
 
-    Private Sub TSBtnQuit_Click(sender As Object, e As EventArgs) Handles TSBtnQuit.Click
+    Private Sub TSBtnQuit_Click(sender As Object, e As EventArgs) Handles TSBtnQuit.Click, BeendenToolStripMenuItem.Click
         Me.Close()
+    End Sub
+
+    Private Sub NeuAnmeldenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeuAnmeldenToolStripMenuItem.Click
+        CType(MdiParent, frmMain).NeuAnmeldenToolStripMenuItem.PerformClick()
     End Sub
 
 

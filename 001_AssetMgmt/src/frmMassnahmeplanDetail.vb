@@ -404,8 +404,12 @@ Public Class frmMassnahmeplanDetail
         ' changed.
         Me.FormDataChanged = False
     End Sub
-    Private Sub TSBtnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnQuit.Click
+    Private Sub TSBtnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnQuit.Click, BeendenToolStripMenuItem.Click
         Me.Close()
+    End Sub
+
+    Private Sub NeuAnmeldenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NeuAnmeldenToolStripMenuItem.Click
+        CType(MdiParent, frmMain).NeuAnmeldenToolStripMenuItem.PerformClick()
     End Sub
 #End Region
 

@@ -247,8 +247,12 @@ Public Class frmVorgabe
         End If
     End Sub
 
-    Private Sub TSBtnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnQuit.Click
+    Private Sub TSBtnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnQuit.Click, BeendenToolStripMenuItem.Click
         Me.Close()
+    End Sub
+
+    Private Sub NeuAnmeldenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NeuAnmeldenToolStripMenuItem.Click
+        CType(MdiParent, frmMain).NeuAnmeldenToolStripMenuItem.PerformClick()
     End Sub
 
     Private Sub TreeVorgabe_AfterNodeSelect(ByVal sender As Object, ByVal e As DevComponents.AdvTree.AdvTreeNodeEventArgs) Handles TreeVorgabe.AfterNodeSelect

@@ -414,9 +414,15 @@ Namespace C1.Win.C1TrueDBGrid
             m_Intern -= 1
         End Sub
 
+        ' A column that both the columns here and the DataGridView's own hold: while the columns are
+        ' rebound, a repaint can come between the two.
+        Private Function Gebunden(i As Integer) As Boolean
+            Return i >= 0 AndAlso i < m_Spalten.Count AndAlso i < MyBase.ColumnCount
+        End Function
+
         Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
             MyBase.OnCellFormatting(e)
-            If e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_Spalten.Count Then Return
+            If Not Gebunden(e.ColumnIndex) Then Return
             Dim d As Object = m_Spalten(e.ColumnIndex).ValueItems.Anzeige(e.Value)
             If d Is Nothing OrElse e.DesiredType IsNot GetType(String) Then Return
             e.Value = If(TypeOf d Is Image, "", d.ToString())
@@ -427,7 +433,9 @@ Namespace C1.Win.C1TrueDBGrid
         ' an image are drawn centred in the cell.
         Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
             MyBase.OnCellPainting(e)
-            If e.Handled OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_Spalten.Count Then Return
+            ' A cell of a column the DataGridView no longer holds is left unpainted (painting it throws).
+            If e.ColumnIndex >= MyBase.ColumnCount Then e.Handled = True
+            If e.Handled OrElse Not Gebunden(e.ColumnIndex) Then Return
             If e.RowIndex = -1 Then
                 If Not m_FilterBar Then Return
                 e.PaintBackground(e.CellBounds, False)

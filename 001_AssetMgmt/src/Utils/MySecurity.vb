@@ -20,12 +20,20 @@ Public Class MySecurity
     End Property
 #End If
 
+    'Was Set_Form_Security ausgeblendet oder gesperrt hat, mit dem eigenen Wert davor (Objekt, Eigenschaft, Wert)
+    Private m_Vorher As New List(Of Object())
+
     ''' <summary>
     ''' Die Einschränkungen aller Mitarbeiter werden einmal als Tabelle "Security" in Globals.SecurityDaten geladen.
     ''' Die Rechte der Rollen addieren sich: ein Objekt ist ausgeblendet bzw. gesperrt, wenn jede aktive Rolle des
-    ''' Mitarbeiters es so einschränkt (invisible sperrt auch).
+    ''' Mitarbeiters es so einschränkt (invisible sperrt auch). Ein neuer Aufruf (Neu anmelden) stellt zuerst
+    ''' her, was ein früherer ausgeblendet oder gesperrt hat, und wendet dann die Rechte des jetzt angemeldeten an.
     ''' </summary>
     Public Sub Set_Form_Security(ByVal frm As Form)
+        For i As Integer = m_Vorher.Count - 1 To 0 Step -1
+            CallByName(m_Vorher(i)(0), m_Vorher(i)(1), CallType.Let, m_Vorher(i)(2))
+        Next
+        m_Vorher.Clear()
         If Not SecurityDaten.Tables.Contains("Security") Then
             Dim da As New SqlClient.SqlDataAdapter(
                 "select mf.mitarbeiternr, o.SecurityForm, coalesce(o.SecurityObject, '') as SecurityObject, coalesce(o.SecurityObjectItem, '') as SecurityObjectItem, " &
@@ -44,8 +52,8 @@ Public Class MySecurity
             For Each r As DataRowView In dv
                 For Each o As Global._FRReporting.Utils.MyFormControls In objekte
                     If UCase(o.MySecurityObject) = UCase(r("SecurityObject")) And UCase(o.MySecurityObjectItem) = UCase(r("SecurityObjectItem")) Then
-                        If CBool(r("bInvisible")) Then o.MyControl.Visible = False
-                        If CBool(r("bReadonly")) Then Sperren(o.MyControl)
+                        If CBool(r("bInvisible")) Then Setzen(o.MyControl, "Visible", False, True)
+                        If CBool(r("bReadonly")) Then Sperren(o.MyControl, True)
                     End If
                 Next
             Next
@@ -137,14 +145,20 @@ Public Class MySecurity
         Next
     End Sub
 
-    Private Sub Sperren(ByVal obj As Object)
+    Private Sub Sperren(ByVal obj As Object, Optional ByVal bMerken As Boolean = False)
         If TypeOf obj Is TextBoxBase Then
-            obj.ReadOnly = True
+            Setzen(obj, "ReadOnly", True, bMerken)
         ElseIf TypeOf obj Is C1.Win.C1TrueDBGrid.C1TrueDBGrid Then
-            obj.AllowUpdate = False
+            Setzen(obj, "AllowUpdate", False, bMerken)
         Else
-            obj.Enabled = False
+            Setzen(obj, "Enabled", False, bMerken)
         End If
+    End Sub
+
+    'Mit bMerken kommt der Wert davor in m_Vorher (Menü-/Toolbar-Einträge: Available, der eigene Wert von Visible)
+    Private Sub Setzen(ByVal obj As Object, ByVal sEigenschaft As String, ByVal bWert As Boolean, ByVal bMerken As Boolean)
+        If bMerken Then m_Vorher.Add({obj, sEigenschaft, CallByName(obj, If(sEigenschaft = "Visible" AndAlso TypeOf obj Is ToolStripItem, "Available", sEigenschaft), CallType.Get)})
+        CallByName(obj, sEigenschaft, CallType.Let, bWert)
     End Sub
 End Class
 End Namespace
