@@ -94,9 +94,11 @@ Namespace C1.Win.C1TrueDBGrid
             m_Intern += 1
             Try
                 MyBase.Rows.Clear()
-                ' Mono keeps its first shown column (first_col_index) across new columns; back to the start.
+                ' Mono keeps its scroll bar's value and its first shown column (first_col_index) across
+                ' new columns; back to the start.
+                HorizontalScrollBar.Value = 0
                 HorizontalScrollingOffset = 0
-                GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(Me, 0)
+                ErsteSpalte?.SetValue(Me, 0)
                 MyBase.Columns.Clear()
                 For Each c As C1DataColumn In m_Spalten
                     If c.m_Box IsNot Nothing Then c.m_Box.Dispose()
@@ -235,14 +237,21 @@ Namespace C1.Win.C1TrueDBGrid
             End Try
         End Sub
 
-        ' Moves the DataGridView's current cell to the current row.
+        ' Mono's first shown column.
+        Private Shared ReadOnly ErsteSpalte As Reflection.FieldInfo = GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        ' Moves the DataGridView's current cell to the current row. The columns shown stay: Mono
+        ' would scroll the cell's column into view.
         Private Sub Zeigen()
             If m_Pos < 0 OrElse m_Pos >= MyBase.Rows.Count Then Return
             Dim gc As DataGridViewColumn = If(CurrentCell IsNot Nothing, MyBase.Columns(CurrentCell.ColumnIndex), Splits(0).DisplayColumns.Erste())
             If gc Is Nothing OrElse Not gc.Visible Then Return
+            Dim iWert As Integer = HorizontalScrollBar.Value, oErste As Object = ErsteSpalte?.GetValue(Me)
             m_Intern += 1
             Try
                 CurrentCell = MyBase.Rows(m_Pos).Cells(gc.Index)
+                HorizontalScrollBar.Value = iWert
+                ErsteSpalte?.SetValue(Me, oErste)
             Catch
             Finally
                 m_Intern -= 1
@@ -433,8 +442,6 @@ Namespace C1.Win.C1TrueDBGrid
         ' an image are drawn centred in the cell.
         Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
             MyBase.OnCellPainting(e)
-            ' A cell of a column the DataGridView no longer holds is left unpainted (painting it throws).
-            If e.ColumnIndex >= MyBase.ColumnCount Then e.Handled = True
             If e.Handled OrElse Not Gebunden(e.ColumnIndex) Then Return
             If e.RowIndex = -1 Then
                 If Not m_FilterBar Then Return
