@@ -93,6 +93,9 @@ Namespace C1.Win.C1TrueDBGrid
             Dim v As DataView = If(m_EigeneSicht, New DataView(CType(q, DataTable)), CType(q, DataView))
             m_Intern += 1
             Try
+                ' Mono leaves a cell being edited as the current cell when the rows are cleared, and
+                ' Columns.Clear then throws: the edit is dropped first.
+                CancelEdit()
                 MyBase.Rows.Clear()
                 ' Mono keeps its scroll bar's value and its first shown column (first_col_index) across
                 ' new columns; back to the start.
