@@ -374,6 +374,7 @@ Public Class clsApplication
             ' Reading this property has a side effect: it stores the expanded path back into the
             ' field, so a later Insert or Update sends the resolved folder instead of the
             ' %APPDATA% token.
+            If m_sTmp_filepath.IsNull Then Return m_sTmp_filepath
             Dim sTmp As String = m_sTmp_filepath.ToString
             ' UCase makes the token test case-insensitive, so "%AppData%" and "%appdata%" are both
             ' found.
