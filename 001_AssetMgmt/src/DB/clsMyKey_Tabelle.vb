@@ -35,11 +35,12 @@ Public Class clsMyKey_Tabelle
 				End If
 			End If
 
-			' The connection may already be open from the branch above. Open on an open connection
-			' throws, and the empty Catch lets execution go on either way.
+			' The connection may already be open from the branch above, so it is opened here only
+			' when it is not open yet.
 			Try
-				oCommand.Connection.Open()
+				If oCommand.Connection.State <> ConnectionState.Open Then oCommand.Connection.Open()
 			Catch ex As Exception
+				Throw
 			Finally
 			End Try
 			oCommand.ExecuteNonQuery()
