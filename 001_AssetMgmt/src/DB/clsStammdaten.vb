@@ -39,6 +39,7 @@ Public Class clsStammdaten
             Return otable
 
         Catch ex As Exception
+            Throw
 
         Finally
             oConnection.Close()
