@@ -21,6 +21,7 @@ Public Class FrmToolTipEditor
     Private Sub FrmToolTipEditor_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Globals.Set_ToolTips = False
         Globals.ToolTipDaten.Tables.Clear()
+        evh = Nothing
     End Sub
 
     Private Sub FrmToolTipEditor_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -70,8 +71,8 @@ Public Class FrmToolTipEditor
                 .Parameters.Add(New SqlParameter("@outtooltip", SqlDbType.VarChar, 1024, ParameterDirection.Output, True, 0, 0, "", DataRowVersion.Proposed, ""))
                 .Connection.Open()
                 .ExecuteNonQuery()
-                ' An empty result counts as no stored text and returns False.
-                If cmdGetData.Parameters("@outtooltip").Value <> "" Then
+                ' An empty or null result counts as no stored text and returns False.
+                If Not IsDBNull(cmdGetData.Parameters("@outtooltip").Value) AndAlso cmdGetData.Parameters("@outtooltip").Value <> "" Then
                     Me.txtToolTip.Text = cmdGetData.Parameters("@outtooltip").Value
                     Return True
                 Else
@@ -81,6 +82,8 @@ Public Class FrmToolTipEditor
             End With
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Return False
         Finally
             ' The shared connection is closed here even when the call fails, so other callers find
             ' it closed again.
@@ -114,6 +117,8 @@ Public Class FrmToolTipEditor
             End With
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Return False
         Finally
             cmdSaveData.Connection.Close()
         End Try
