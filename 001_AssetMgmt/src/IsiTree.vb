@@ -36,9 +36,9 @@ Public Class IsiTree
             ' would throw because it still belongs to treedata.
             dsas.Tables.Add(dt.Copy())
             If Not dsas.Relations.Contains("SelfRefenceRelation") Then
-                ' Each row's children are the rows whose Parentid equals its id. The relation also
-                ' puts a unique constraint on id, so duplicate ids make this Add throw.
-                dsas.Relations.Add("SelfRefenceRelation", dsas.Tables(0).Columns("id"), dsas.Tables(0).Columns("Parentid"))
+                ' Each row's children are the rows whose Parentid equals its id. The relation
+                ' creates no constraints, so a Parentid without a matching id is allowed.
+                dsas.Relations.Add("SelfRefenceRelation", dsas.Tables(0).Columns("id"), dsas.Tables(0).Columns("Parentid"), False)
             End If
 
             dt.Dispose()
@@ -288,7 +288,7 @@ Public Class IsiTree
 
             dsas.Tables.Add(dt.Copy())
             If Not dsas.Relations.Contains("SelfRefenceRelation") Then
-                dsas.Relations.Add("SelfRefenceRelation", dsas.Tables(0).Columns("id"), dsas.Tables(0).Columns("Parentid"))
+                dsas.Relations.Add("SelfRefenceRelation", dsas.Tables(0).Columns("id"), dsas.Tables(0).Columns("Parentid"), False)
             End If
 
             dt.Dispose()
