@@ -290,6 +290,7 @@ Public Class MassnahmeDetailBearbeitung
         If MsgBox("Haben Sie die Prüfung abgeschlossen und das Resultat festgehlaten?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 
             Call massnahme.Get_Data(Massnahmenr)
+            massnahme.sMassnahmeResultat = txtBeschreibung.Text
             ' während der Dauer der Prüfung ist entweder der verantwortliche in der Massnahme angemeldet oder ein Mitarbeiter, der prüft (aktueller verantwortlicher)
             ' das bedeuted: Mitarbeiter trägt die prüfung ein
             '------------------------------------------------------------------------------------------------------------------------------------------------    
@@ -310,6 +311,7 @@ Public Class MassnahmeDetailBearbeitung
             End If
             Call massnahme.Save_Data()
 
+            FormDataChanged = False
             Me.Close()
         End If
     End Sub
