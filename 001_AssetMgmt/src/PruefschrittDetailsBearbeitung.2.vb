@@ -328,7 +328,8 @@ Public Class PruefschrittDetailsBearbeitung
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         Finally
             Me.Cursor = Cursors.Default
             Application.DoEvents()
@@ -445,7 +446,7 @@ Public Class PruefschrittDetailsBearbeitung
     Public Sub Refresh_Finding_Dokumente()
         If (C1Findings.Splits(0).Rows.Count < 1) Then
             DokumenteFindings.Init()
-            DokumenteFindings.Show_Toolbar = IsReadonly
+            DokumenteFindings.Show_Toolbar = Not IsReadonly
         Else
 
 
@@ -751,6 +752,8 @@ Public Class PruefschrittDetailsBearbeitung
             ' A measure's responsible person who is not the step's current responsible person may
             ' only edit measures and their documents. Create and delete stay disabled, even on a
             ' read-only form.
+            tsbtnMassnahmeerfassen.Enabled = True
+            tsbtnMassnahmeLoeschen.Enabled = True
             If C1Massnahmen.Columns("Verantwortungnr").Value = Globals.clsmitarbeiter.iMitarbeiternr.Value Then
                 If Pruefschritt.iAktueller_Verantwortlicher <> Globals.clsmitarbeiter.iMitarbeiternr.Value Then
                     ToolStripMassnahmen.Enabled = True
