@@ -288,7 +288,11 @@ Public Class PruefschrittDetailsBearbeitung
 
             End Try
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            sec.Set_Form_Readonly(Me)
+            TSBtnSave.Visible = False
+            btnPruefungabgeschlossen.Enabled = False
         Finally
             Cursor = Cursors.Default
             Application.DoEvents()
@@ -377,7 +381,7 @@ Public Class PruefschrittDetailsBearbeitung
     Public Sub Refresh_Finding_Dokumente()
         If Me.C1Findings.Splits(0).Rows.Count < 1 Then
             DokumenteFindings.Init()
-            DokumenteFindings.Show_Toolbar = IsReadonly
+            DokumenteFindings.Show_Toolbar = Not IsReadonly
             Exit Sub
         End If
         Try
@@ -647,6 +651,8 @@ Public Class PruefschrittDetailsBearbeitung
                 ToolStripMassnahmen.Enabled = False
                 Exit Sub
             End If
+            tsbtnMassnahmeerfassen.Enabled = True
+            tsbtnMassnahmeLoeschen.Enabled = True
             ' If the measure is the user's own and the step is currently with someone else, only
             ' editing is offered; create and delete stay disabled.
             If Me.C1Massnahmen.Columns("Verantwortungnr").Value = Globals.clsmitarbeiter.iMitarbeiternr.Value Then      'Für eigene
@@ -677,6 +683,7 @@ Public Class PruefschrittDetailsBearbeitung
                 Refresh_Massnahmen()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
