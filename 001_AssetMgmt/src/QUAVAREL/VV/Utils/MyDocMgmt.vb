@@ -40,6 +40,7 @@ Namespace QUAVAREL.VV.Utils
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)
+                connection.Close()
                 Return False
             End Try
 
@@ -72,13 +73,15 @@ Namespace QUAVAREL.VV.Utils
                 End Select
                 lngLength = UBound(bString, 1)
 
-                Dim fStr As New IO.FileStream(filename, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+                Dim fStr As New IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
                 fStr.Write(bString, 0, lngLength)
                 fStr.Close()
                 fStr = Nothing
                 Return True
             Catch ex As Exception
                 Return False
+            Finally
+                connection.Close()
             End Try
         End Function
 
@@ -117,6 +120,7 @@ Namespace QUAVAREL.VV.Utils
                 da.Fill(ds, "Dokument")
 
                 If ds.Tables(0).Rows.Count = 0 Then
+                    connection.Close()
                     Return False
                 Else
                     myDr = ds.Tables(0).Rows(0)
@@ -162,7 +166,7 @@ Namespace QUAVAREL.VV.Utils
                 Dim lngLength As Long = UBound(bStringWhole, 1)
                 filename = FileInFolder(filename, myDr.Item(6).ToString)
 
-                Dim fStr As New IO.FileStream(filename, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+                Dim fStr As New IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
                 fStr.Write(bStringWhole, 0, lngLength)
                 fStr.Close()
                 fStr = Nothing
@@ -240,7 +244,7 @@ Namespace QUAVAREL.VV.Utils
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)
-                Return False
+                Return ""
             End Try
 
             fStr = Nothing
@@ -276,6 +280,7 @@ Namespace QUAVAREL.VV.Utils
 
         Public Function Get_RptDatei(Auswertungnr As String, Optional fname As String = "") As String
             Dim connection As New SqlClient.SqlConnection
+            Dim fStr As IO.FileStream = Nothing
             Dim da As New SqlClient.SqlDataAdapter("select * from AuswertungRptDatei where AuswertungDateiNr = " & Str(Auswertungnr), connection)
             Dim cb As New SqlClient.SqlCommandBuilder(da)
             Dim ds As New DataSet
@@ -301,11 +306,13 @@ Namespace QUAVAREL.VV.Utils
 
                 lngLength = UBound(bString, 1)
 
-                Dim fStr As New IO.FileStream(filename, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+                fStr = New IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
                 fStr.Write(bString, 0, lngLength)
                 fStr.Close()
                 fStr = Nothing
             Catch ex As Exception
+                If fStr IsNot Nothing Then fStr.Close()
+                connection.Close()
                 Return ""
             End Try
             cb = Nothing
@@ -356,7 +363,7 @@ Namespace QUAVAREL.VV.Utils
             da = Nothing
             connection.Close()
             connection = Nothing
-
+            Return True
         End Function
 
         Public Function Get_Architekturfile(Applikationnr As String, Optional fname As String = "") As String
@@ -385,11 +392,12 @@ Namespace QUAVAREL.VV.Utils
 
                 lngLength = UBound(bString, 1)
 
-                Dim fStr As New IO.FileStream(filename, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+                Dim fStr As New IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
                 fStr.Write(bString, 0, lngLength)
                 fStr.Close()
                 fStr = Nothing
             Catch ex As Exception
+                connection.Close()
                 Return ""
             End Try
             cb = Nothing
