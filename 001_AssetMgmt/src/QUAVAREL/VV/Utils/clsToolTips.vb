@@ -31,6 +31,7 @@ Namespace QUAVAREL.VV.Utils
             Dim dvr As DataRowView
             Dim dv As DataView
             Load_Data()
+            If ToolTipData.Tables.Count < 1 Then Exit Function
             MyTooltip.IsBalloon = True
             MyTooltip.UseFading = True
             MyTooltip.UseAnimation = True
