@@ -178,12 +178,12 @@ Public Class DomainTable
             End With
 
             da.SelectCommand = load_data_sqlcommand
-            ' Any error while opening or filling is caught without a message. Tabledata then has
+            ' Any error while opening or filling is shown in a message box. Tabledata then has
             ' no table, and later access to Tables(0) throws.
             da.Fill(Tabledata, "Domaintable")
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             connection.Close()
             da.Dispose()
@@ -276,6 +276,7 @@ Public Class DomainTable
 
         With selectcommand
             .CommandText = Select_Proc
+            .Parameters.Clear()
             .Parameters.Add("@iErrorCode", SqlDbType.Int, 4)
             .Parameters.Item(0).Value = 0
             .CommandType = CommandType.StoredProcedure
@@ -291,7 +292,7 @@ Public Class DomainTable
             da.SelectCommand = selectcommand
             da.Fill(Tabledata, "Domaintable")
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             connection.Close()
             da.Dispose()
@@ -326,6 +327,7 @@ Public Class DomainTable
             da.SelectCommand = lbasedata_selectcommand
             da.Fill(BaseData, "Basedata")
         Catch ex As Exception
+            Throw
         Finally
             connection.Close()
             da.Dispose()
@@ -424,7 +426,7 @@ Public Class DomainTable
     End Function
 
     ''' <summary>
-    ''' Maps only Int32, String, Boolean, DateTime and Double. Any other column type shows its type
+    ''' Maps only Int32, Int16, Decimal, String, Boolean, DateTime and Double. Any other column type shows its type
     ''' name in a message box.
     ''' </summary>
     Private Function Get_SqlDBType(ByVal col As DataColumn) As SqlDbType
@@ -441,6 +443,10 @@ Public Class DomainTable
             Return SqlDbType.DateTime
         ElseIf col.DataType.Name = "Double" Then
             Return SqlDbType.Float
+        ElseIf col.DataType.Name = "Decimal" Then
+            Return SqlDbType.Decimal
+        ElseIf col.DataType.Name = "Int16" Then
+            Return SqlDbType.SmallInt
         Else
             MsgBox(col.DataType.Name)
         End If
@@ -460,11 +466,10 @@ Public Class DomainTable
 
         ' BaseData has to be loaded before both Generate_* calls, because they read
         ' BaseData.Tables(0).
-        Load_BaseData()
-        Generate_Update_Statement()
-        Generate_Insert_Statement()
-
         Try
+            Load_BaseData()
+            Generate_Update_Statement()
+            Generate_Insert_Statement()
             ' Modified rows go through UpdateCommand and Added rows through InsertCommand. Errors
             ' are shown to the user and not rethrown.
             da.Update(Tabledata, Tabledata.Tables(0).TableName)
@@ -506,7 +511,7 @@ Public Class DomainTable
             da.Fill(Tabledata, "Domaintable")
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             connection.Close()
             da.Dispose()
@@ -525,8 +530,12 @@ Public Class DomainTable
         conn.OpenConnection()
 
         ' The connection is opened only for fetching the new key and closed again right after.
-        Dim Key As Integer = lkey.get_dbkey(Me.Tablename)
-        conn.CloseConnection(True)
+        Dim Key As Integer
+        Try
+            Key = lkey.get_dbkey(Me.Tablename)
+        Finally
+            conn.CloseConnection(True)
+        End Try
         lkey.Dispose()
 
 
