@@ -105,7 +105,7 @@ Public Class MyMessage
 
         Select Case Buttons
             Case MsgBoxStyle.OkCancel
-                dlg.btnYes.Visible = True
+                dlg.btnOK.Visible = True
                 dlg.btnAbbruch.Visible = True
 
             Case MsgBoxStyle.YesNo
@@ -143,9 +143,10 @@ Public Class MyMessage
 
         dlg.txtmsg.Text = msgtext
 
-        dlg.ShowDialog()
+        Dim res As System.Windows.Forms.DialogResult = dlg.ShowDialog()
+        dlg.Dispose()
 
-        Select Case dlg.DialogResult
+        Select Case res
 
             ' Abort is reported as Cancel, so callers only need to check Cancel.
             Case System.Windows.Forms.DialogResult.Cancel, System.Windows.Forms.DialogResult.Abort
@@ -156,6 +157,9 @@ Public Class MyMessage
 
             Case System.Windows.Forms.DialogResult.Yes
                 Return MsgBoxResult.Yes
+
+            Case System.Windows.Forms.DialogResult.OK
+                Return MsgBoxResult.Ok
 
         End Select
 
