@@ -205,9 +205,10 @@ Public Class clsFinding
         Try
             conn.OpenConnection()
             Me.Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
 
 
