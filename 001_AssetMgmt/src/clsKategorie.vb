@@ -152,10 +152,11 @@ Public Class clsKategorie
         Try
             Globals.conn.OpenConnection()
             Me.Insert()
-            Globals.conn.CloseConnection(True)
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            Globals.conn.CloseConnection(True)
         End Try
 
 
