@@ -102,7 +102,7 @@ Public Class clsKategorieTree
 
 
         Catch ex As System.Exception
-
+            Throw
 
         Finally
             myConnection.Close()
