@@ -75,9 +75,11 @@ Public Class clsMassnahme
         iMassnahmeNr = Nr
         conn.OpenConnection()
 
-        daten = SelectOne()
-
-        conn.CloseConnection(True)
+        Try
+            daten = SelectOne()
+        Finally
+            conn.CloseConnection(True)
+        End Try
 
         Try
             MutiererText = Get_Mutierer(iMutierer)
@@ -98,9 +100,11 @@ Public Class clsMassnahme
 
         conn.OpenConnection()
 
-        Update()
-
-        conn.CloseConnection(True)
+        Try
+            Update()
+        Finally
+            conn.CloseConnection(True)
+        End Try
 
         Neuer_Datensatz = False
 
@@ -163,6 +167,7 @@ Public Class clsMassnahme
 
         MyKey.Dispose()
 
+        iMassnahmeNr = CInt(intNeuerKey)
         bAktiv = True
         daErstellt_am = Now
         daMutiert_am = Now
@@ -173,9 +178,11 @@ Public Class clsMassnahme
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Function
+        Finally
+            conn.CloseConnection(True)
         End Try
 
         Neuer_Datensatz = True
