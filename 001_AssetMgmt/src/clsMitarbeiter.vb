@@ -174,6 +174,8 @@ Public Class clsMitarbeiterDaten
 
         MyKey.Dispose()
 
+        iMitarbeiternr = CInt(intNeuerKey)
+
         bAktiv = True
         daErstellt_am = Now
         daMutiert_am = Now
@@ -190,10 +192,13 @@ Public Class clsMitarbeiterDaten
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
-            ' An insert error only shows a message; Neuer_Datensatz is still set to True.
+            ' An insert error shows a message and returns 0 without flagging a new record.
             MsgBox(ex.Message)
+            Neuer_Datensatz = False
+            Return 0
+        Finally
+            conn.CloseConnection(True)
         End Try
 
         Neuer_Datensatz = True
