@@ -82,8 +82,11 @@ Public Class clsPruefschritt
         cpMainConnectionProvider = conn
         iPruefschrittNr = Nr
         conn.OpenConnection()
-        daten = SelectOne()
-        conn.CloseConnection(True)
+        Try
+            daten = SelectOne()
+        Finally
+            conn.CloseConnection(True)
+        End Try
 
         Try
             MutiererText = Get_Mutierer(iMutierer.Value)
@@ -99,8 +102,11 @@ Public Class clsPruefschritt
         iMutierer = clsmitarbeiter.iMitarbeiternr
         daMutiert_am = Now
         conn.OpenConnection()
-        Update()
-        conn.CloseConnection(True)
+        Try
+            Update()
+        Finally
+            conn.CloseConnection(True)
+        End Try
         Neuer_Datensatz = False
 
     End Function
@@ -139,8 +145,11 @@ Public Class clsPruefschritt
         End If
         cpMainConnectionProvider = conn
         conn.OpenConnection()
-        MyBase.Delete()
-        conn.CloseConnection(True)
+        Try
+            MyBase.Delete()
+        Finally
+            conn.CloseConnection(True)
+        End Try
         Neuer_Datensatz = False
 
     End Function
@@ -160,9 +169,10 @@ Public Class clsPruefschritt
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
 
         Neuer_Datensatz = True
