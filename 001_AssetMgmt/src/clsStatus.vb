@@ -29,6 +29,7 @@ Public Class clsStatus
         cbbox.DisplayMember = "Bezeichnung"
         cbbox.ValueMember = "pruefschrittstatusnr"
         cbbox.SelectedValue = aktuellerStatus
+        Return dt
     End Function
     ''' <summary>
     ''' Copies by column name, so dr must contain every column of dt.
