@@ -192,9 +192,10 @@ Public Class clsVorgabe
         Try
             conn.OpenConnection()
             Me.Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
 
         Neuer_Datensatz = True
