@@ -162,8 +162,8 @@ INSERT INTO Vorgabe VALUES
 INSERT INTO VorgabeDefinition VALUES
  (1, 2, 'Berechtigungen prüfen', 'Berechtigungen werden jährlich geprüft.', '', '2099-12-31', 1, NOW(), NOW(), 1);
 
--- Key counters (sp_get_dbkey): one per table, above the seeded keys. Vorgabe and VorgabeDefinition both
--- draw definition keys, so they get separate ranges.
+-- Key counters (sp_get_dbkey): one per table, above the seeded keys. Vorgabe and VorgabeDefinition get
+-- separate ranges.
 INSERT INTO key_tabelle (beschreibung, key_wert, mandantnr, aktiv, erstellt_am, mutiert_am, mutierer)
 SELECT TABLE_NAME, IF(TABLE_NAME = 'vorgabedefinition', 1000, 100), 1, 1, NOW(), NOW(), 1
 FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE();

@@ -169,7 +169,7 @@ Public Class clsVorgabeDefinition
         ' erstellt einen neuen Eintrag in der Haupttabelle
         Dim MeinKey As New DB.clsMyKey_Tabelle
         MeinKey.cpMainConnectionProvider = conn
-        Dim newkey As Long = MeinKey.get_dbkey("Vorgabe")
+        Dim newkey As Long = MeinKey.get_dbkey("VorgabeDefinition")
         MeinKey.Dispose()
 
         iVorgabeDefinitionNr = newkey
@@ -186,10 +186,11 @@ Public Class clsVorgabeDefinition
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
 
         Catch oExcept As Exception
             MsgBox(oExcept.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
 
         Neuer_Datensatz = True
