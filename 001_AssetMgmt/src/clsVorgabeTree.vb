@@ -51,7 +51,7 @@ Public Class clsVorgabeTree
             DS.Tables.Add(UnsortedDT.Copy())
             If DS.Relations.Contains("SelfRefenceRelation") = False Then
                 ' The relation puts a unique constraint on id, so duplicate ids make Add throw. In
-                ' Search_Eintraege that exception is swallowed and the tree stays empty.
+                ' Search_Eintraege that exception is shown in a message and the tree stays empty.
                 DS.Relations.Add("SelfRefenceRelation", DS.Tables(0).Columns("id"), DS.Tables(0).Columns("Parentid"))
             End If
             UnsortedDT.Dispose()
@@ -68,7 +68,7 @@ Public Class clsVorgabeTree
         Load_Treedata(Searchstring)
         Try
             ' Tables(0) is read without checking the count. If the load failed, the exception is
-            ' swallowed and the tree stays empty.
+            ' shown in a message and the tree stays empty.
             If Not treedata Is Nothing Then
                 'load children for  root node(s)
                 Dim UnsortedView As DataView = treedata.Tables(0).DefaultView
@@ -85,7 +85,8 @@ Public Class clsVorgabeTree
                 DS = Nothing
                 tree.ExpandAll()
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>
