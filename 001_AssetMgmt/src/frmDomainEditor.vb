@@ -105,6 +105,7 @@ Public Class frmDomainEditor
             ' edits find a key and skip this block.
             If (Me.C1Daten.Columns(0).Value Is DBNull.Value) Then
                 Dim clsCB As New AssetMgmt.DB.clsMyKey_Tabelle
+                Try
                 clsCB.cpMainConnectionProvider = conn
                 Dim key As Long = clsCB.get_dbkey(tablename)
                 Me.C1Daten.Columns(0).Value = key
@@ -119,7 +120,9 @@ Public Class frmDomainEditor
                         Me.C1Daten.Columns(i).Value = 1
                     End If
                 Next
-                clsCB.Dispose()
+                Finally
+                    clsCB.Dispose()
+                End Try
             End If
 
 
