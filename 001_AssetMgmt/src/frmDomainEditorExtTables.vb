@@ -68,6 +68,8 @@ Public Class frmDomainEditorExtTables
                         da.Update(ds, "ExtTable")
                     Catch ex As Exception
                         MsgBox(ex.Message)
+                        e.Cancel = True
+                        Exit Sub
                     End Try
                 End If
             End If
