@@ -233,6 +233,7 @@ Partial Public Class frmISI
             txtHilfsmittel.Text = ""
             txtVerantwortlich.Text = ""
             txtVerantwortungISI.Text = ""
+            txtVerantwortungPlan.Text = ""
             txtAktuellVerantwortlich.Text = ""
             txtTermin.Text = ""
             txtZugewiesen.Text = ""
@@ -267,7 +268,7 @@ Partial Public Class frmISI
 
     Private Sub WeiterleitenToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
         Try
-            Dim frmitem As New frmWeitergabe(C1Daten.Columns("Pruefschrittnr").Value)
+            Using frmitem As New frmWeitergabe(C1Daten.Columns("Pruefschrittnr").Value)
             frmitem.ShowDialog()
 
             If frmitem.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -299,6 +300,7 @@ Partial Public Class frmISI
                 End If
                 Refresh_All()
             End If
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -313,7 +315,6 @@ Partial Public Class frmISI
         ' reassigned afterwards.
         Refresh_Tree()
         TreeUebersicht.SelectedNode = node
-        node.Dispose()
         Refresh_All()
     End Sub
 #End Region
@@ -412,10 +413,11 @@ Partial Public Class frmISI
 #End Region
 
     Private Sub ctxMenuPruefschritt_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs)
-        ' The items below are still hidden or shown according to status even when the menu itself
-        ' is hidden.
+        ' With no rows the menu is hidden and its opening cancelled, so the items below are skipped.
         If C1Daten.Splits(0).Rows.Count < 1 Then
             ctxMenuPruefschritt.Visible = False
+            e.Cancel = True
+            Exit Sub
         Else
             ctxMenuPruefschritt.Visible = True
         End If
