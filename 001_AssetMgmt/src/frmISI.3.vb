@@ -97,7 +97,7 @@ Partial Public Class frmISI
             Catch
                 Me.DokumenteDefinition.ThemaNr = -1
             End Try
-            Me.DokumenteDefinition.Refresh()
+            Me.DokumenteDefinition.Refresh_Dokumente()
             Me.DokumenteDefinition.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
         Catch
 
@@ -149,6 +149,7 @@ Partial Public Class frmISI
                 Me.TreeUebersicht.SelectedNode = ExpandedNode
                 Refresh_All(0)
             End If
+            frmWeitergeben.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -214,6 +215,7 @@ Partial Public Class frmISI
                 Me.TreeUebersicht.SelectedNode = ExpandedNode
                 Refresh_All(0)
             End If
+            frmWeitergeben.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
