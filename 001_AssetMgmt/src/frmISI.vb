@@ -244,13 +244,16 @@ Partial Public Class frmISI
     End Sub
     Public Sub Refresh_All(Optional key As Integer = 0)
         OnRefreshAll = True
-        clsisi.Get_Data(Me.C1Daten, Me.TreeUebersicht.SelectedNode.Tag)
-        ' With no rows, RowColChange does not fire, so neither button would otherwise be updated.
-        If Me.C1Daten.Splits(0).Rows.Count = 0 Then
-            tsbtnAssessmentAnzeigen.Visible = False
-            tsbtnPruefschrittbearbeiten.Visible = False
-        End If
-        OnRefreshAll = False
+        Try
+            clsisi.Get_Data(Me.C1Daten, Me.TreeUebersicht.SelectedNode.Tag)
+            ' With no rows, RowColChange does not fire, so neither button would otherwise be updated.
+            If Me.C1Daten.Splits(0).Rows.Count = 0 Then
+                tsbtnAssessmentAnzeigen.Visible = False
+                tsbtnPruefschrittbearbeiten.Visible = False
+            End If
+        Finally
+            OnRefreshAll = False
+        End Try
         refresh_all_Details()
 
     End Sub
@@ -268,6 +271,7 @@ Partial Public Class frmISI
             Me.txtHilfsmittel.Text = ""
             Me.txtVerantwortlich.Text = ""
             Me.txtVerantwortungISI.Text = ""
+            Me.txtVerantwortungPlan.Text = ""
             Me.txtAktuellVerantwortlich.Text = ""
             Me.txtTermin.Text = ""
             Me.txtZugewiesen.Text = ""
@@ -379,7 +383,6 @@ Partial Public Class frmISI
         Me.Refresh_Tree()
 
         Me.TreeUebersicht.SelectedNode = tbtrSlected
-        tbtrSlected.Dispose()
         Me.Refresh_All()
 
 
