@@ -17,10 +17,11 @@ Public Class frmMailInfo
     ''' Loads both reminder values for the current employee when the form opens.
     ''' </summary>
     Sub get_data()
+        Dim MyConnection As New SqlConnection
         Try
             Dim DS As New DataSet
             '****** SQL- Connection festlegen             
-            Dim MyConnection As New SqlConnection
+
             '****** DataAdapter festlegen 
             Dim MyCommand As New SqlDataAdapter("", MyConnection)
             '****** SQL-Command erzeugen 
@@ -47,6 +48,8 @@ Public Class frmMailInfo
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            MyConnection.Close()
         End Try
     End Sub
 
@@ -71,7 +74,7 @@ Public Class frmMailInfo
         cmd.Parameters.Add(New SqlClient.SqlParameter("@fnkt", SqlDbType.Int, 4, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, 2))
         cmd.Parameters.Add(New SqlClient.SqlParameter("@param1", SqlDbType.Int, 4, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, clsmitarbeiter.iMitarbeiternr.Value))
         ' Free text typed into the boxes is sent as is and converted to Int only on execute, so a
-        ' non-numeric entry throws from ExecuteNonQuery, which nothing here catches.
+        ' non-numeric entry throws from ExecuteNonQuery and its message is shown.
         cmd.Parameters.Add(New SqlClient.SqlParameter("@param2", SqlDbType.Int, 4, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, cbboxmailtyp1.Text))
         cmd.Parameters.Add(New SqlClient.SqlParameter("@param3", SqlDbType.Int, 4, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, cbboxmailtyp2.Text))
 
@@ -79,9 +82,14 @@ Public Class frmMailInfo
         cmd.Connection = MyConnection
         MyConnection.ConnectionString = sConnectionString
 
-        MyConnection.Open()
-        cmd.ExecuteNonQuery()
-        MyConnection.Close()
+        Try
+            MyConnection.Open()
+            cmd.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            MyConnection.Close()
+        End Try
 
     End Sub
 
