@@ -80,8 +80,9 @@ Public Class frmMain
         Dim fi As IO.FileInfo
 
         For Each fi In aryFi
-            Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(fi.FullName)
-            Imagel.Images.Add(img)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(fi.FullName)
+                Imagel.Images.Add(New System.Drawing.Bitmap(img))
+            End Using
         Next
 
     End Sub
@@ -107,8 +108,11 @@ Public Class frmMain
         clsapplication.iApplikationsnr = 1
         clsapplication.cpMainConnectionProvider = conn
         conn.OpenConnection()
-        clsapplication.SelectOne()
-        conn.CloseConnection(True)
+        Try
+            clsapplication.SelectOne()
+        Finally
+            conn.CloseConnection(True)
+        End Try
 
         ' With login enabled the user picks an identity. Otherwise the employee is looked up by TG
         ' number and re-login is hidden.
@@ -284,7 +288,7 @@ Public Class frmMain
     Private Sub PrüfschrittToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrüfschrittToolStripMenuItem.Click
         Try
             ' DoEvents lets the wait cursor appear before the child form is built. Errors while
-            ' opening are swallowed, and Finally always restores the cursor.
+            ' opening are shown, and Finally always restores the cursor.
             Me.Cursor = Cursors.WaitCursor
 
             Application.DoEvents()
@@ -294,7 +298,7 @@ Public Class frmMain
             frm.Show()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         Finally
             Me.Cursor = Cursors.Default
             Application.DoEvents()
@@ -340,7 +344,7 @@ Public Class frmMain
             frm.MdiParent = Me
             frm.Show()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         Finally
             Me.Cursor = Cursors.Default
             Application.DoEvents()
