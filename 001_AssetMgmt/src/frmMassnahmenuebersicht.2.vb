@@ -166,9 +166,8 @@ Public Class frmMassnahmenuebersicht
 
         Try
 
-            ' All fields are blanked first. With Option Strict Off, assigning a DBNull column
-            ' value throws, which skips the fields after it, and those fields then stay empty
-            ' instead of holding the last row's values.
+            ' All fields are blanked first. If reading a column throws, the fields after it are
+            ' skipped, and those fields then stay empty instead of holding the last row's values.
             Me.txtBezeichnung.Text = ""
             Me.txtBeschreibung.Text = ""
             Me.txtPruefgegenstand.Text = ""
@@ -186,21 +185,21 @@ Public Class frmMassnahmenuebersicht
             Me.txtMutierer.Text = ""
 
             'Aktivität
-            Me.txtBezeichnung.Text = Me.C1Daten.Columns("Bezeichnung").Value
-            Me.txtBeschreibung.Text = Me.C1Daten.Columns("Beschreibung").Value
-            Me.txtPruefgegenstand.Text = Me.C1Daten.Columns("Pruefgegenstand").Value
-            Me.txtMassnahmen.Text = Me.C1Daten.Columns("Massnahmen").Value
-            Me.txtEreignisse.Text = Me.C1Daten.Columns("Ergebnisse").Value
-            Me.txtHilfsmittel.Text = Me.C1Daten.Columns("Hilfsmittel").Value
-            Me.txtVerantwortlich.Text = Me.C1Daten.Columns("Hauptverantwortung").Value
-            Me.txtAktuellVerantwortlich.Text = Me.C1Daten.Columns("aktuell_verantwortlich").Value
-            Me.txtVerantwortungISI.Text = Me.C1Daten.Columns("Verantwortung_isi").Value
+            Me.txtBezeichnung.Text = Me.C1Daten.Columns("Bezeichnung").Value & ""
+            Me.txtBeschreibung.Text = Me.C1Daten.Columns("Beschreibung").Value & ""
+            Me.txtPruefgegenstand.Text = Me.C1Daten.Columns("Pruefgegenstand").Value & ""
+            Me.txtMassnahmen.Text = Me.C1Daten.Columns("Massnahmen").Value & ""
+            Me.txtEreignisse.Text = Me.C1Daten.Columns("Ergebnisse").Value & ""
+            Me.txtHilfsmittel.Text = Me.C1Daten.Columns("Hilfsmittel").Value & ""
+            Me.txtVerantwortlich.Text = Me.C1Daten.Columns("Hauptverantwortung").Value & ""
+            Me.txtAktuellVerantwortlich.Text = Me.C1Daten.Columns("aktuell_verantwortlich").Value & ""
+            Me.txtVerantwortungISI.Text = Me.C1Daten.Columns("Verantwortung_isi").Value & ""
 
-            Me.txtZugewiesen.Text = Me.C1Daten.Columns("Zugewiesen").Value
-            Me.txtErstelltam.Text = Me.C1Daten.Columns("erstellt_am").Value
-            Me.txtMutiertam.Text = Me.C1Daten.Columns("mutiert_am").Value
-            Me.txtMutierer.Text = Me.C1Daten.Columns("mutierer").Value
-            Me.txtTermin.Text = Me.C1Daten.Columns("Termin").Value
+            Me.txtZugewiesen.Text = Me.C1Daten.Columns("Zugewiesen").Value & ""
+            Me.txtErstelltam.Text = Me.C1Daten.Columns("erstellt_am").Value & ""
+            Me.txtMutiertam.Text = Me.C1Daten.Columns("mutiert_am").Value & ""
+            Me.txtMutierer.Text = Me.C1Daten.Columns("mutierer").Value & ""
+            Me.txtTermin.Text = Me.C1Daten.Columns("Termin").Value & ""
 
 
         Catch ex As Exception
@@ -217,7 +216,7 @@ Public Class frmMassnahmenuebersicht
         Try
             ' Forwarding writes a note, then a history entry, then the measure's new responsible
             ' person and status. Refresh_All reloads the grid at the end.
-            Dim dlgWeitergabe As New frmWeitergabe(C1Daten.Columns("MassnahmeNr").Value)
+            Using dlgWeitergabe As New frmWeitergabe(C1Daten.Columns("MassnahmeNr").Value)
             dlgWeitergabe.ShowDialog()
             If dlgWeitergabe.DialogResult = Windows.Forms.DialogResult.OK Then
                 'Notiz eintragen
@@ -242,6 +241,7 @@ Public Class frmMassnahmenuebersicht
 
                 Me.Refresh_All()
             End If
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -293,7 +293,7 @@ Public Class frmMassnahmenuebersicht
 
         ' With no rows, the menu is hidden, because every item needs a current row.
         If C1Daten.Splits(0).Rows.Count < 1 Then
-            ctxMenuPruefschritt.Visible = False
+            e.Cancel = True
         Else
             ctxMenuPruefschritt.Visible = True
         End If
@@ -328,7 +328,7 @@ Public Class frmMassnahmenuebersicht
         If MsgBox("Ist die Massnahme definitiv abgeschlossen?", vbQuestion + vbYesNo) = vbYes Then
 
             Massnahme.Get_Data(Me.C1Daten.Columns("PruefschrittNr").Value)
-            Dim dlgWeitergabe As New frmWeitergabe(Massnahme.iMassnahmeNr, Massnahme.iVerantwortungIsINr)
+            Using dlgWeitergabe As New frmWeitergabe(Massnahme.iMassnahmeNr, Massnahme.iVerantwortungIsINr)
             dlgWeitergabe.ShowDialog()
             If dlgWeitergabe.DialogResult = Windows.Forms.DialogResult.OK Then
                 Massnahme.iAktueller_Verantwortlicher = dlgWeitergabe.cbboxmitarbeiter.SelectedValue
@@ -342,6 +342,7 @@ Public Class frmMassnahmenuebersicht
                 h.Dispose()
                 Me.Refresh_All()
             End If
+            End Using
         End If
 
     End Sub
