@@ -285,8 +285,8 @@ skipadd:
         Me.Refresh_Details()
     End Sub
     ''' <summary>
-    ''' Fields are cleared first. Assigning a DBNull cell to Text throws, and the Catch then ends
-    ''' the fill, so the later fields and the documents panel keep empty or old values.
+    ''' Fields are cleared first. Empty (DBNull) cells are shown as empty text, so the later fields
+    ''' and the documents panel are still filled.
     ''' </summary>
     Public Sub Refresh_Details()
         Try
@@ -302,15 +302,15 @@ skipadd:
             Me.txtBezeichnung.Text = ""
             Me.txtGueltigbis.Text = ""
 
-            Me.txtPruefgegenstand.Text = Me.C1Daten.Columns("Pruefgegenstand").Value
-            Me.txtPeriodizitaet.Text = Me.C1Daten.Columns("Periodizitaet").Value
-            Me.txtPrioritaet.Text = Me.C1Daten.Columns("Prioritaet").Value
-            Me.txtZeitpunkt.Text = Me.C1Daten.Columns("Zeitpunkt").Value
-            Me.txtVerantwortlich.Text = Me.C1Daten.Columns("Verantwortung").Value
-            Me.txtVerantwortungISI.Text = Me.C1Daten.Columns("Verantwortung_ISI").Value
-            Me.txtBeschreibung.Text = Me.C1Daten.Columns("Beschreibung").Value
-            Me.txtBezeichnung.Text = Me.C1Daten.Columns("Bezeichnung").Value
-            Me.txtGueltigbis.Text = Me.C1Daten.Columns("Gueltig_bis").Value
+            Me.txtPruefgegenstand.Text = Convert.ToString(Me.C1Daten.Columns("Pruefgegenstand").Value)
+            Me.txtPeriodizitaet.Text = Convert.ToString(Me.C1Daten.Columns("Periodizitaet").Value)
+            Me.txtPrioritaet.Text = Convert.ToString(Me.C1Daten.Columns("Prioritaet").Value)
+            Me.txtZeitpunkt.Text = Convert.ToString(Me.C1Daten.Columns("Zeitpunkt").Value)
+            Me.txtVerantwortlich.Text = Convert.ToString(Me.C1Daten.Columns("Verantwortung").Value)
+            Me.txtVerantwortungISI.Text = Convert.ToString(Me.C1Daten.Columns("Verantwortung_ISI").Value)
+            Me.txtBeschreibung.Text = Convert.ToString(Me.C1Daten.Columns("Beschreibung").Value)
+            Me.txtBezeichnung.Text = Convert.ToString(Me.C1Daten.Columns("Bezeichnung").Value)
+            Me.txtGueltigbis.Text = Me.C1Daten.Columns("Gueltig_bis").Value & ""
 
             'Dokumente zuweisen
             Me.DokumenteAllgemein.Show_Toolbar = False
@@ -454,13 +454,13 @@ skipadd:
 
             If MsgBox("Massnahme löschen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 ' The number is read from the grid's current row again after the confirmation,
-                ' just before deleting. A failure raises no message, because the Catch is empty.
+                ' just before deleting. A failure shows its message from the Catch.
                 Dataset = massnahmeplan.Get_Data(Me.C1Daten.Columns("massnahmeplannr").Value)
                 Deleted = massnahmeplan.Delete_Data(0)
                 Refresh_List()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
