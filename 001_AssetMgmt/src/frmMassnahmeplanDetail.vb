@@ -388,6 +388,7 @@ Public Class frmMassnahmeplanDetail
         If Me.massnahmeplannr = 0 Then
             Dim nr As Integer = Me.massnahmeplan.Add_New
             massnahmeplannr = nr
+            Me.DokumenteAllgemein.ThemaNr = nr
             Me.massnahmeplan.Get_Data(nr)
             Me.cbAktiv.Checked = True
         Else
@@ -425,7 +426,8 @@ Public Class frmMassnahmeplanDetail
         If Me.tsCbxFilter.Text = "-- Alle --" Then Exit Sub
 
         Try
-            For Each nd As DevComponents.AdvTree.Node In Me.TreeStruktur.Nodes
+            For i As Integer = Me.TreeStruktur.Nodes.Count - 1 To 0 Step -1
+                Dim nd As DevComponents.AdvTree.Node = Me.TreeStruktur.Nodes(i)
                 If Trim(nd.Text) <> Trim(Me.tsCbxFilter.Text) Then nd.Remove()
             Next
         Catch
@@ -486,6 +488,7 @@ Public Class frmMassnahmeplanDetail
 
         ' A link node's first child carries the expiry date in Text and the active flag in Tag. If
         ' that date child was clicked, move up to the link itself.
+        If Me.TreeZuordnung.SelectedNode Is Nothing Then Exit Sub
         If IsDate(Me.TreeZuordnung.SelectedNode.Text) Then Me.TreeZuordnung.SelectedNode = Me.TreeZuordnung.SelectedNode.Parent
 
         Dim defdetail As New FrmDefinition_Pruefplan
@@ -529,7 +532,7 @@ Public Class frmMassnahmeplanDetail
             End If
         Next
 
-        If Me.TreeZuordnung.SelectedNode.Nodes(0).Text < "31.12.2099" And Me.TreeZuordnung.SelectedNode.Text > Now.ToString Then _
+        If CDate(Me.TreeZuordnung.SelectedNode.Nodes(0).Text) < CDate("31.12.2099") And CDate(Me.TreeZuordnung.SelectedNode.Nodes(0).Text) > Now Then _
                                 Me.TreeZuordnung.SelectedNode.ImageIndex = 3
 
 
@@ -548,6 +551,7 @@ Public Class frmMassnahmeplanDetail
 
             Me.FormDataChanged = True
         End If
+        defdetail.Dispose()
     End Sub
 
     Private Sub TSBtnSuche_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnSuche.Click
