@@ -199,6 +199,10 @@ Public Class frmPPlan
         vi3.Value = 2
         vi4.DisplayValue = B4
         vi4.Value = 3
+        For Each oldVi As C1.Win.C1TrueDBGrid.ValueItem In C1Daten.Columns.Item("Icon").ValueItems.Values
+            If TypeOf oldVi.DisplayValue Is IDisposable Then CType(oldVi.DisplayValue, IDisposable).Dispose()
+        Next
+        C1Daten.Columns.Item("Icon").ValueItems.Values.Clear()
         C1Daten.Columns.Item("Icon").ValueItems.Values.Add(vi1)
         C1Daten.Columns.Item("Icon").ValueItems.Values.Add(vi2)
         C1Daten.Columns.Item("Icon").ValueItems.Values.Add(vi3)
@@ -226,6 +230,7 @@ Public Class frmPPlan
             txtZeitpunkt.Text = ""
             txtVerantwortlich.Text = ""
             txtVerantwortungISI.Text = ""
+            txtVerantwortlichPlan.Text = ""
             txtBeschreibung.Text = ""
             txtBezeichnung.Text = ""
             txtGueltigbis.Text = ""
@@ -361,7 +366,7 @@ Public Class frmPPlan
                 Refresh_List()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
