@@ -211,6 +211,11 @@ Public Class frmPPlan
         i4.DisplayValue = ImageUnprimed
         i4.Value = 3
 
+        For Each oldItem As ValueItem In C1Daten.Columns("Icon").ValueItems.Values
+            Dim oldImage As System.Drawing.Bitmap = TryCast(oldItem.DisplayValue, System.Drawing.Bitmap)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
+        Next
+        C1Daten.Columns("Icon").ValueItems.Values.Clear()
         C1Daten.Columns("Icon").ValueItems.Values.Add(i1)
         C1Daten.Columns("Icon").ValueItems.Values.Add(i2)
         C1Daten.Columns("Icon").ValueItems.Values.Add(i3)
@@ -234,29 +239,30 @@ Public Class frmPPlan
     End Sub
     Public Sub Refresh_Details()
         Try
-            ' Fields are cleared first because CStr on a DBNull cell throws. The Catch then ends
-            ' the method, leaving that field and every one after it empty instead of showing the
-            ' previous plan's values.
+            ' Fields are cleared first. If reading a cell throws, the Catch ends the method,
+            ' leaving that field and every one after it empty instead of showing the previous
+            ' plan's values.
             txtPruefgegenstand.Text = ""
             txtPrioritaet.Text = ""
             txtPeriodizitaet.Text = ""
             txtZeitpunkt.Text = ""
             txtVerantwortlich.Text = ""
             txtVerantwortungISI.Text = ""
+            txtVerantwortlichPlan.Text = ""
             txtBeschreibung.Text = ""
             txtBezeichnung.Text = ""
             txtGueltigbis.Text = ""
 
-            txtPruefgegenstand.Text = CStr(C1Daten.Columns("Pruefgegenstand").Value)
-            txtPeriodizitaet.Text = CStr(C1Daten.Columns("Periodizitaet").Value)
-            txtPrioritaet.Text = CStr(C1Daten.Columns("Prioritaet").Value)
-            txtZeitpunkt.Text = CStr(C1Daten.Columns("Zeitpunkt").Value)
-            txtVerantwortlich.Text = CStr(C1Daten.Columns("Verantwortung").Value)
-            txtVerantwortungISI.Text = CStr(C1Daten.Columns("Verantwortung_ISI").Value)
-            txtVerantwortlichPlan.Text = CStr(C1Daten.Columns("VerantwortungPlan").Value)
-            txtBeschreibung.Text = CStr(C1Daten.Columns("Beschreibung").Value)
-            txtBezeichnung.Text = CStr(C1Daten.Columns("Bezeichnung").Value)
-            txtGueltigbis.Text = CStr(C1Daten.Columns("Gueltig_bis").Value)
+            txtPruefgegenstand.Text = CellText(C1Daten.Columns("Pruefgegenstand").Value)
+            txtPeriodizitaet.Text = CellText(C1Daten.Columns("Periodizitaet").Value)
+            txtPrioritaet.Text = CellText(C1Daten.Columns("Prioritaet").Value)
+            txtZeitpunkt.Text = CellText(C1Daten.Columns("Zeitpunkt").Value)
+            txtVerantwortlich.Text = CellText(C1Daten.Columns("Verantwortung").Value)
+            txtVerantwortungISI.Text = CellText(C1Daten.Columns("Verantwortung_ISI").Value)
+            txtVerantwortlichPlan.Text = CellText(C1Daten.Columns("VerantwortungPlan").Value)
+            txtBeschreibung.Text = CellText(C1Daten.Columns("Beschreibung").Value)
+            txtBezeichnung.Text = CellText(C1Daten.Columns("Bezeichnung").Value)
+            txtGueltigbis.Text = CellText(C1Daten.Columns("Gueltig_bis").Value)
 
             DokumenteAllgemein.Show_Toolbar = False
             DokumenteAllgemein.ConnectionString = Globals.sConnectionString
@@ -274,6 +280,11 @@ Public Class frmPPlan
 
         End Try
     End Sub
+
+    Private Function CellText(ByVal value As Object) As String
+        If IsDBNull(value) Then Return ""
+        Return CStr(value)
+    End Function
 
     Private Sub TSBtnAddNew_Click(sender As Object, e As EventArgs) Handles TSBtnAddNew.Click
         Dim frmDetail As New frmPruefplanDetail
@@ -377,7 +388,7 @@ Public Class frmPPlan
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
