@@ -403,6 +403,7 @@ Public Class frmPruefplanDetail
             ' A new entry gets its number here and is active by default. An existing entry is
             ' reloaded before the form values are copied over it.
             Me.Pruefplannr = Pruefplan.Add_New
+            DokumenteAllgemein.ThemaNr = Me.Pruefplannr
             Pruefplan.Get_Data(Me.Pruefplannr)
             cbAktiv.Checked = True
         Else
@@ -503,6 +504,8 @@ Public Class frmPruefplanDetail
 
         If Not TSBtnSave.Enabled Or Not TSBtnSave.Visible Then Exit Sub
 
+        If TreeZuordnung.SelectedNode Is Nothing Then Exit Sub
+
         If IsDate(TreeZuordnung.SelectedNode.Text) Then
             TreeZuordnung.SelectedNode = TreeZuordnung.SelectedNode.Parent
         End If
@@ -539,7 +542,7 @@ Public Class frmPruefplanDetail
             End If
         Next
 
-        If TreeZuordnung.SelectedNode.Nodes(0).Text < "31.12.2099" And TreeZuordnung.SelectedNode.Text > Now.ToString Then
+        If CDate(TreeZuordnung.SelectedNode.Nodes(0).Text) < New Date(2099, 12, 31) And CDate(TreeZuordnung.SelectedNode.Nodes(0).Text) > Now Then
             TreeZuordnung.SelectedNode.ImageIndex = 3
         End If
 
@@ -555,6 +558,7 @@ Public Class frmPruefplanDetail
             Pruefplan.Update_Zuordnung(TreeZuordnung.SelectedNode.Tag, neueverbindung.Aktiv, neueverbindung.Gueltig_Bis)
             FormDataChanged = True
         End If
+        neueverbindung.Dispose()
     End Sub
 
     Private Sub TSBtnSuche_Click(sender As Object, e As EventArgs) Handles TSBtnSuche.Click
