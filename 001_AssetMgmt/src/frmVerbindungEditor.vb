@@ -77,8 +77,8 @@ Public Class frmVerbindungEditor
 
         ' On the first call domaintablebottom is still Nothing. The empty Catch lets the bottom
         ' table be built anyway.
+        check_changes()
         Try
-            check_changes()
             domaintablebottom.dispose()
 
         Catch
@@ -125,7 +125,11 @@ Public Class frmVerbindungEditor
         If domaintablebottom.Tabledata.HasChanges Then
             Dim Check As MsgBoxResult
             Check = msg.Show_MessageYesNo(3)
-            If Check = MsgBoxResult.Yes Then domaintablebottom.Save_Data()
+            If Check = MsgBoxResult.Yes Then
+                domaintablebottom.Save_Data()
+            Else
+                domaintablebottom.Tabledata.RejectChanges()
+            End If
         End If
 
     End Sub
@@ -171,7 +175,8 @@ Public Class frmVerbindungEditor
     Private Sub C1DatenLeft_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1DatenLeft.DoubleClick
         Try
             BtnVerbinden_Click(sender, e)
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -180,8 +185,8 @@ Public Class frmVerbindungEditor
         Try
             check_changes()
             Refresh_Bottomtable()
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -189,7 +194,7 @@ Public Class frmVerbindungEditor
         Try
             BtnVerbinden_Click(sender, e)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
