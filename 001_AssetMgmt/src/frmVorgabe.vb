@@ -235,8 +235,8 @@ Public Class frmVorgabe
     Private Sub frmVorgabe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         VorgabeTree.Load_Treeview(TreeVorgabe)
         VorgabeTree.Refresh_Filter(tsCbxFilter)
-        ' Nodes(0) requires the loaded tree to have at least one root node.
-        TreeVorgabe.SelectedNode = TreeVorgabe.Nodes(0)
+        ' The first root node is selected only when the loaded tree has one.
+        If TreeVorgabe.Nodes.Count > 0 Then TreeVorgabe.SelectedNode = TreeVorgabe.Nodes(0)
         AddChanges(Me)
         sec.Set_Form_Security(Me)
         ' ToolStripStruktur.Visible is read after Set_Form_Security and decides whether both
@@ -452,8 +452,8 @@ Public Class frmVorgabe
                 If MsgBox("Struktureintragwirklich löschen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Vorgabe.Get_Data(C1Daten.Columns("Vorgabeid").Value)
 
-                    ' The parent is captured before the tree is cleared. If selecting it
-                    ' afterwards throws, the first root node is selected instead.
+                    ' The parent is captured before the tree is cleared and found again by its
+                    ' key afterwards. If that fails, the first root node is selected instead.
                     Dim n As Node = TreeVorgabe.SelectedNode.Parent
                     ' The record deleted here is the one for the selected tree node's Tag.
                     Vorgabe.Get_Data(TreeVorgabe.SelectedNode.Tag)
@@ -461,6 +461,8 @@ Public Class frmVorgabe
                     TreeVorgabe.Nodes.Clear()
                     VorgabeTree.Load_Treeview(TreeVorgabe)
                     Try
+                        n = VorgabeTree.FindNode(TreeVorgabe.Nodes, n.Tag, n.Tag.ToString)
+                        If n Is Nothing Then n = TreeVorgabe.Nodes(0)
                         TreeVorgabe.SelectedNode = n
                     Catch ex As Exception
                         TreeVorgabe.SelectedNode = TreeVorgabe.Nodes(0)
@@ -469,7 +471,7 @@ Public Class frmVorgabe
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -532,7 +534,7 @@ Public Class frmVorgabe
                 If tsCbxFilter.Text <> "" Then
                     tsCbxFilter_SelectedIndexChanged(sender, e)
                 End If
-                TreeVorgabe.SelectedNode = n
+                TreeVorgabe.SelectedNode = VorgabeTree.FindNode(TreeVorgabe.Nodes, n.Tag, n.Tag.ToString)
                 C1Daten.Bookmark = b
             End If
 
@@ -556,6 +558,8 @@ Public Class frmVorgabe
                     TreeVorgabe.Nodes.Clear()
                     VorgabeTree.Load_Treeview(TreeVorgabe)
                     Try
+                        n = VorgabeTree.FindNode(TreeVorgabe.Nodes, n.Tag, n.Tag.ToString)
+                        If n Is Nothing Then n = TreeVorgabe.Nodes(0)
                         TreeVorgabe.SelectedNode = n
                     Catch ex As Exception
                         TreeVorgabe.SelectedNode = TreeVorgabe.Nodes(0)
@@ -564,7 +568,7 @@ Public Class frmVorgabe
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -708,7 +712,7 @@ Public Class frmVorgabe
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
