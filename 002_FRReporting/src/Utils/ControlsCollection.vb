@@ -1,14 +1,14 @@
 Namespace Utils
 Public Class ControlsCollection
     ''' <summary>
-    ''' Shared, so each new ControlsCollection replaces the list for every instance, and
+    ''' Held per instance, so each ControlsCollection keeps its own list, and
     ''' ControlWalker fills it.
     ''' </summary>
-    Private Shared m_controls As Collection
+    Private m_controls As Collection
 
     Public Sub New(ByVal myForm As Windows.Forms.Form)
         m_controls = New Collection
-        Dim cWalker As New ControlWalker(myForm)
+        Dim cWalker As New ControlWalker(myForm, m_controls)
     End Sub
 
     'Returns a collection containing all the controls on 
@@ -39,16 +39,16 @@ Public Class ControlsCollection
     Private Class ControlWalker
         Private mContainer As Object
 
-        Public Sub New(ByVal Container As Object)
+        Public Sub New(ByVal Container As Object, ByVal list As Collection)
             Dim ctl As Windows.Forms.Control
 
             ' Depth first: each control is added before its children, so a parent always comes
             ' before its child controls.
             If Container.haschildren Then
                 For Each ctl In Container.controls
-                    m_controls.Add(ctl)
+                    list.Add(ctl)
                     If ctl.HasChildren Then
-                        Dim cWalker As New ControlWalker(ctl)
+                        Dim cWalker As New ControlWalker(ctl, list)
                     End If
                 Next ctl
             End If
