@@ -58,6 +58,7 @@ Public Class MyFormControls
         Dim MyKey As New DB.clsMyKey_Tabelle
         MyKey.cpMainConnectionProvider = conn
         Dim SecurityNr As Integer
+        Try
         SecurityNr = MyKey.get_dbkey("SecurityObject")
         security.cpMainConnectionProvider = conn
         conn.OpenConnection()
@@ -74,14 +75,16 @@ Public Class MyFormControls
         security.iMutierer = Mitarbeiternr
         security.iMandantnr = Mitarbeiternr
         security.Insert()
+        Finally
         conn.CloseConnection(True)
         security.Dispose()
         MyKey.Dispose()
+        End Try
 
     End Function
     ''' <summary>
-    ''' Opens and closes conn.scoDBConnection itself. Any exception is swallowed and the function
-    ''' returns False, which lets Write_Object_to_DB go on to insert.
+    ''' Opens and closes conn.scoDBConnection itself. Any exception is passed on to the caller, so
+    ''' Write_Object_to_DB does not go on to insert.
     ''' </summary>
     Private Function Objexists() As Boolean
         Dim objCmd As New SqlClient.SqlCommand
@@ -104,6 +107,7 @@ Public Class MyFormControls
             End If
 
         Catch ex As Exception
+            Throw
         Finally
             objCmd.Connection.Close()
         End Try
