@@ -122,6 +122,14 @@ Public Class frmAuswertung
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Try
+                xls.DisplayAlerts = False
+                xls.Quit()
+            Catch
+            End Try
+            For Each comObj As Object In New Object() {wsh, _wb, xls}
+                If comObj IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(comObj) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(comObj)
+            Next
         End Try
 
         ' False means some step threw; the message box was the only report.
@@ -214,14 +222,13 @@ Public Class frmAuswertung
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         SaveFileDialog1.AddExtension = True
         SaveFileDialog1.Filter = "Excel-Dateien|*.xlsx|CSV-Dateien|*.CSV"
-        SaveFileDialog1.DefaultExt.Insert(0, "*.xlsx")
+        SaveFileDialog1.DefaultExt = "xlsx"
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
             If SaveFileDialog1.FileName <> "" Then
-                ' The check is case-sensitive; every other name, including the CSV choice, takes
+                ' The check ignores case; every other name, including the CSV choice, takes
                 ' the semicolon export in the system ANSI code page.
-                If SaveFileDialog1.FileName.EndsWith("xlsx") Then
+                If SaveFileDialog1.FileName.EndsWith("xlsx", StringComparison.OrdinalIgnoreCase) Then
                     DatatableToExcel(Auswertungsdaten.Tables(0), SaveFileDialog1.FileName)
-                    Process.Start(SaveFileDialog1.FileName)
                 Else
                     C1Daten.ExportToDelimitedFile(SaveFileDialog1.FileName, C1.Win.C1TrueDBGrid.RowSelectorEnum.AllRows, ";", "", "", True, System.Text.Encoding.Default.BodyName)
                     Process.Start(SaveFileDialog1.FileName)
