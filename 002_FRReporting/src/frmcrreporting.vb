@@ -85,11 +85,13 @@ Public Class frmcrreporting
 
             myrep.Preview = Me.PreviewControl1
             myrep.Design()
-            ' The report is disposed and the form is closed only after the designer returns.
+            ' On success, the report is disposed and the form is closed only after the designer returns.
             myrep.Dispose()
             Me.Close()
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            myrep.Dispose()
             MsgBox(ex.Message)
         End Try
 
@@ -132,6 +134,8 @@ Public Class frmcrreporting
             myrep.Show()
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            myrep.Dispose()
             MsgBox(ex.Message)
         End Try
     End Sub
