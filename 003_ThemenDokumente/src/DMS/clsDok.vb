@@ -37,8 +37,11 @@ Namespace DMS
             Me.cpMainConnectionProvider = conn
             Me.iDokumentNr = New SqlTypes.SqlInt32(Nr)
             Call conn.OpenConnection()
-            Call Me.SelectOne()
-            Call conn.CloseConnection(True)
+            Try
+                Call Me.SelectOne()
+            Finally
+                Call conn.CloseConnection(True)
+            End Try
 			
 		End Function
 		
@@ -51,8 +54,11 @@ Namespace DMS
             Me.daMutiert_am = New SqlTypes.SqlDateTime(Now)
             Me.iMutierer = New SqlTypes.SqlInt32(Mitarbeiternr)
             Call conn.OpenConnection()
-            Call Me.Update()
-            Call conn.CloseConnection(True)
+            Try
+                Call Me.Update()
+            Finally
+                Call conn.CloseConnection(True)
+            End Try
 			Neuer_Datensatz = False
             Return Me.iDokumentNr.Value
 		End Function
@@ -84,8 +90,11 @@ Namespace DMS
             Me.daMutiert_am = New SqlTypes.SqlDateTime(Now)
             Me.iMutierer = New SqlTypes.SqlInt32(Globals.Mitarbeiternr)
             Call conn.OpenConnection()
-            Call Me.Insert()
-            Call conn.CloseConnection(True)
+            Try
+                Call Me.Insert()
+            Finally
+                Call conn.CloseConnection(True)
+            End Try
             Neuer_Datensatz = True
             Return ikey
 		End Function
@@ -101,8 +110,11 @@ Namespace DMS
             Me.daMutiert_am = New SqlTypes.SqlDateTime(Now)
             Me.iMutierer = New SqlTypes.SqlInt32(Mitarbeiternr)
             Call conn.OpenConnection()
-            Call Me.Update()
-            Call conn.CloseConnection(True)
+            Try
+                Call Me.Update()
+            Finally
+                Call conn.CloseConnection(True)
+            End Try
 			Neuer_Datensatz = False
 		End Function
 
@@ -114,8 +126,11 @@ Namespace DMS
             If Not Basenr = 0 Then Call Get_Dokument(Basenr)
             Me.cpMainConnectionProvider = conn
             Call conn.OpenConnection()
-            Call MyBase.Delete()
-            Call conn.CloseConnection(True)
+            Try
+                Call MyBase.Delete()
+            Finally
+                Call conn.CloseConnection(True)
+            End Try
             Neuer_Datensatz = False
         End Function
 		''' <summary>
@@ -146,8 +161,11 @@ Namespace DMS
             Me.iSpeichertypNr = New SqlTypes.SqlInt32(1)
             Me.cpMainConnectionProvider = conn
             Call conn.OpenConnection()
-            Call Me.Insert()
-            Call conn.CloseConnection(True)
+            Try
+                Call Me.Insert()
+            Finally
+                Call conn.CloseConnection(True)
+            End Try
             Neuer_Datensatz = True
             Return ikey
         End Function
@@ -231,7 +249,7 @@ Namespace DMS
 			'Parameter
 			Try
 				sqlCmd.Parameters.Add(New SqlClient.SqlParameter("@keyvalue", SqlDbType.VarChar, 255, ParameterDirection.Input, True, CType(10, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Keyvalue))
-				sqlCmd.Parameters.Add(New SqlClient.SqlParameter("@doktype", SqlDbType.Int, 4, ParameterDirection.Input, True, CType(10, Byte), CType(0, Byte), "", DataRowVersion.Proposed, 0))
+				sqlCmd.Parameters.Add(New SqlClient.SqlParameter("@doktype", SqlDbType.Int, 4, ParameterDirection.Input, True, CType(10, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Doktype))
 				sqlCmd.Parameters.Add(New SqlClient.SqlParameter("@mitarbeiternr", SqlDbType.Int, 4, ParameterDirection.Input, True, CType(10, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Mitarbeiternr))
 				dta.Fill(ds)
 				Return ds
