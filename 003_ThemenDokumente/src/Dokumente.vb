@@ -227,7 +227,7 @@ Public Class Dokumente
                 ' after rebinding.
                 i = C1Dokumente.Bookmark
                 ' The grid stays disabled while it is rebound and is enabled again at the end. If
-                ' anything fails before then, the outer Catch leaves it disabled.
+                ' anything fails before then, the outer Catch enables it again.
                 Me.C1Dokumente.Enabled = False
                 'Dokumente lesen
                 Get_Dokumente(Me.C1Dokumente, Me.ImageListeDocIcon, Me.Doktype)
@@ -247,8 +247,8 @@ Public Class Dokumente
                 End Try
                 Me.C1Dokumente.Enabled = True
 
-            Catch
-
+            Catch ex As Exception
+                Me.C1Dokumente.Enabled = True
             End Try
         End If
 
@@ -309,8 +309,8 @@ Public Class Dokumente
             Me.C1Dokumente.Enabled = True
 
 
-        Catch
-
+        Catch ex As Exception
+            Me.C1Dokumente.Enabled = True
         End Try
 
     End Sub
@@ -570,8 +570,8 @@ Public Class Dokumente
                 Dokument.Delete_Dokument(C1Dokumente.Columns.Item("Dokumentnr").Value)
                 Refresh_Dokumente()
             End If
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
 
