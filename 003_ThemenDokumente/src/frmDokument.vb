@@ -89,6 +89,7 @@ Public Class frmDokument
         ' copies it back into the filename fields through txtHyperlink_TextChanged.
         If cbboxSpeicherung.Text = "Hyperlink" Then
             Me.txtHyperlink.Text = Me.txtOriginalFilename_incl_path.Text
+            Me.FormDataChanged = False
         End If
 
         ' The new-record flag is handed to Dokument once and cleared here.
@@ -114,7 +115,7 @@ Public Class frmDokument
         speichertimer.Interval = 5000
         speichertimer.Enabled = True
 
-        Me.Save_data()
+        If Not Me.Save_data() Then Exit Sub
         txtMutiert_am.Text = Dokument.daMutiert_am.ToString()
 
         Me.FormDataChanged = False
@@ -124,7 +125,8 @@ Public Class frmDokument
 
     Private Sub TSBtnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBtnCopy.Click
         If Not Check_Changes() Then Exit Sub
-        Get_Data(Dokument.Create_Copy(Dokument.iDokumentNr.Value))
+        Aktuelles_Dokument = Dokument.Create_Copy(Dokument.iDokumentNr.Value)
+        Get_Data(Aktuelles_Dokument)
         Dokument.Neuer_Datensatz = True
     End Sub
 
@@ -132,7 +134,8 @@ Public Class frmDokument
         If Not Check_Changes() Then Exit Sub
         ' Get_Data never fills txtFilename, so it is cleared here to keep the previous record's
         ' path from being saved with the new one.
-        Get_Data(Dokument.Add_New(Me.Aktuelles_Element, Me.Doktype))
+        Aktuelles_Dokument = Dokument.Add_New(Me.Aktuelles_Element, Me.Doktype)
+        Get_Data(Aktuelles_Dokument)
         Me.txtFilename.Text = ""
         Dokument.Neuer_Datensatz = True
         Me.txtBezeichnung.Focus()
@@ -142,6 +145,8 @@ Public Class frmDokument
         If MsgBox("Das Dokument wirklich löschen?", _
                    MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Assessment-Managmenet") = MsgBoxResult.Yes Then
             Dokument.Delete_Dokument(Me.Dokument.iDokumentNr.Value)
+            Me.FormDataChanged = False
+            Dokument.Neuer_Datensatz = False
             Me.Close()
         End If
 
@@ -173,8 +178,7 @@ Public Class frmDokument
             Select Case MsgBox("Möchten Sie die Änderungen speichern?", _
                                MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Assessment-Managmenet")
                 Case MsgBoxResult.Yes
-                    Save_data()
-                    Return True
+                    Return Save_data()
                 Case MsgBoxResult.Cancel
                     Return False
                 Case MsgBoxResult.No
