@@ -111,7 +111,7 @@ Namespace Utils
                 ' dropping the extra trailing byte added on save. Example: a 101-byte blob writes
                 ' 100 bytes.
                 Dim size As Int64 = UBound(Contents)
-                Dim BinFile As New FileStream(filename, FileMode.OpenOrCreate, FileAccess.Write)
+                Dim BinFile As New FileStream(filename, FileMode.Create, FileAccess.Write)
                 BinFile.Write(Contents, 0, size)
                 BinFile.Close()
                 BinFile = Nothing
@@ -218,7 +218,7 @@ Namespace Utils
                         ' The file name comes from the row, so it is checked to stay inside the
                         ' temp folder.
                         fullfilename = PathInFolder(fullfilename, DataRow(6).ToString)
-                        Dim BinFile As New FileStream(fullfilename, FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim BinFile As New FileStream(fullfilename, FileMode.Create, FileAccess.Write)
                         BinFile.Write(Contents, 0, size)
                         BinFile.Close()
                         BinFile = Nothing
@@ -504,7 +504,7 @@ Namespace Utils
                 Contents = DataRow(1)
 
                 Dim size As Int64 = UBound(Contents)
-                Dim BinFile As New FileStream(sFilename, FileMode.OpenOrCreate, FileAccess.Write)
+                Dim BinFile As New FileStream(sFilename, FileMode.Create, FileAccess.Write)
                 BinFile.Write(Contents, 0, size)
                 BinFile.Close()
                 BinFile = Nothing

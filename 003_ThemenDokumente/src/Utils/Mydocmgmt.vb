@@ -95,7 +95,7 @@ Public Class MyDocMgmt
                 Case 2
             End Select
             Dim b As Long = UBound(Doc)
-            Dim fs As New FileStream(filename, FileMode.OpenOrCreate, FileAccess.Write)
+            Dim fs As New FileStream(filename, FileMode.Create, FileAccess.Write)
             fs.Write(Doc, 0, b)
             fs.Close()
             fs = Nothing
@@ -343,7 +343,7 @@ Public Class MyDocMgmt
 			End If
 			Dim Doc() As Byte = dsrow.Item(3)
 			Dim b As Long = UBound(Doc)
-			Dim fs As New FileStream(filename, FileMode.OpenOrCreate, FileAccess.Write)
+			Dim fs As New FileStream(filename, FileMode.Create, FileAccess.Write)
 			fs.Write(Doc, 0, b)
 			fs.Close()
 			fs = Nothing
@@ -423,7 +423,7 @@ Public Class MyDocMgmt
 			End If
 			Dim Doc() As Byte = dsrow.Item(1)
 			Dim b As Long = UBound(Doc)
-			Dim fs As New FileStream(filename, FileMode.OpenOrCreate, FileAccess.Write)
+			Dim fs As New FileStream(filename, FileMode.Create, FileAccess.Write)
 			fs.Write(Doc, 0, b)
 			fs.Close()
 			fs = Nothing
