@@ -126,9 +126,9 @@ Public Class frmMassnahmenuebersicht
     Public Sub Refresh_Details()
         Try
 
-            ' All fields are blanked first. A failing read part-way through the Try (for example a
-            ' DBNull value) then leaves the later fields empty rather than showing the previous
-            ' measure's values.
+            ' All fields are blanked first. A failing read part-way through the Try then leaves the
+            ' later fields empty rather than showing the previous measure's values; a DBNull value
+            ' is shown as empty text.
             Me.txtBezeichnung.Text = ""
             Me.txtBeschreibung.Text = ""
             Me.txtPruefgegenstand.Text = ""
@@ -145,21 +145,21 @@ Public Class frmMassnahmenuebersicht
             Me.txtMutiertam.Text = ""
             Me.txtMutierer.Text = ""
 
-            Me.txtBezeichnung.Text = CStr(Me.C1Daten.Columns("Bezeichnung").Value)
-            Me.txtBeschreibung.Text = CStr(Me.C1Daten.Columns("Beschreibung").Value)
-            Me.txtPruefgegenstand.Text = CStr(Me.C1Daten.Columns("Pruefgegenstand").Value)
-            Me.txtMassnahmen.Text = CStr(Me.C1Daten.Columns("Massnahmen").Value)
-            Me.txtEreignisse.Text = CStr(Me.C1Daten.Columns("Ergebnisse").Value)
-            Me.txtHilfsmittel.Text = CStr(Me.C1Daten.Columns("Hilfsmittel").Value)
-            Me.txtVerantwortlich.Text = CStr(Me.C1Daten.Columns("Hauptverantwortung").Value)
-            Me.txtAktuellVerantwortlich.Text = CStr(Me.C1Daten.Columns("aktuell_verantwortlich").Value)
-            Me.txtVerantwortungISI.Text = CStr(Me.C1Daten.Columns("Verantwortung_isi").Value)
-            Me.txtZugewiesen.Text = CStr(Me.C1Daten.Columns("Zugewiesen").Value)
-            Me.txtErstelltam.Text = CStr(Me.C1Daten.Columns("erstellt_am").Value)
-            Me.txtMutiertam.Text = CStr(Me.C1Daten.Columns("mutiert_am").Value)
-            Me.txtMutierer.Text = CStr(Me.C1Daten.Columns("mutierer").Value)
+            Me.txtBezeichnung.Text = Me.C1Daten.Columns("Bezeichnung").Value & ""
+            Me.txtBeschreibung.Text = Me.C1Daten.Columns("Beschreibung").Value & ""
+            Me.txtPruefgegenstand.Text = Me.C1Daten.Columns("Pruefgegenstand").Value & ""
+            Me.txtMassnahmen.Text = Me.C1Daten.Columns("Massnahmen").Value & ""
+            Me.txtEreignisse.Text = Me.C1Daten.Columns("Ergebnisse").Value & ""
+            Me.txtHilfsmittel.Text = Me.C1Daten.Columns("Hilfsmittel").Value & ""
+            Me.txtVerantwortlich.Text = Me.C1Daten.Columns("Hauptverantwortung").Value & ""
+            Me.txtAktuellVerantwortlich.Text = Me.C1Daten.Columns("aktuell_verantwortlich").Value & ""
+            Me.txtVerantwortungISI.Text = Me.C1Daten.Columns("Verantwortung_isi").Value & ""
+            Me.txtZugewiesen.Text = Me.C1Daten.Columns("Zugewiesen").Value & ""
+            Me.txtErstelltam.Text = Me.C1Daten.Columns("erstellt_am").Value & ""
+            Me.txtMutiertam.Text = Me.C1Daten.Columns("mutiert_am").Value & ""
+            Me.txtMutierer.Text = Me.C1Daten.Columns("mutierer").Value & ""
 
-            Me.txtTermin.Text = CStr(Me.C1Daten.Columns("Termin").Value)
+            Me.txtTermin.Text = Me.C1Daten.Columns("Termin").Value & ""
         Catch ex As Exception
 
         End Try
@@ -177,7 +177,7 @@ Public Class frmMassnahmenuebersicht
     Private Sub WeiterleitenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles WeiterleitenToolStripMenuItem.Click
 
         Try
-            Dim frmWeitergabe As New frmWeitergabe(CInt(Me.C1Daten.Columns("MassnahmeNr").Value))
+            Using frmWeitergabe As New frmWeitergabe(CInt(Me.C1Daten.Columns("MassnahmeNr").Value))
 
             frmWeitergabe.ShowDialog()
 
@@ -202,6 +202,7 @@ Public Class frmMassnahmenuebersicht
 
                 Me.Refresh_All()
             End If
+            End Using
 
         Catch ex As Exception : MsgBox(ex.Message)
         End Try
@@ -276,7 +277,7 @@ Public Class frmMassnahmenuebersicht
     Private Sub ctxMenuPruefschritt_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ctxMenuPruefschritt.Opening
         ' Hides the menu when the filtered grid has no rows to act on.
         If Me.C1Daten.Splits(0).Rows.Count < 1 Then
-            Me.ctxMenuPruefschritt.Visible = False
+            e.Cancel = True
         Else
             Me.ctxMenuPruefschritt.Visible = True
         End If
@@ -305,7 +306,7 @@ Public Class frmMassnahmenuebersicht
     Private Sub AbschliessenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AbschliessenToolStripMenuItem.Click
         If MsgBox("Ist die Massnahme definitiv abgeschlossen?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
             Me.Massnahme.Get_Data(CInt(Me.C1Daten.Columns("MassnahmeNr").Value))
-            Dim frmWeitergabe As New frmWeitergabe(CInt(Me.Massnahme.iMassnahmeNr), CInt(Me.Massnahme.iVerantwortungIsINr))
+            Using frmWeitergabe As New frmWeitergabe(CInt(Me.Massnahme.iMassnahmeNr), CInt(Me.Massnahme.iVerantwortungIsINr))
 
             frmWeitergabe.ShowDialog()
             If frmWeitergabe.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -320,6 +321,7 @@ Public Class frmMassnahmenuebersicht
 
                 Me.Refresh_All()
             End If
+            End Using
         End If
 
     End Sub
