@@ -51,6 +51,10 @@ Public Class frmDomainEditor
                 Exit Sub
             ElseIf (answer = vbYes) Then
                 Domaintable.Save_Data()
+                If Domaintable.Tabledata.HasChanges() Then
+                    e.Cancel = True
+                    Exit Sub
+                End If
             End If
 
         End If
