@@ -150,6 +150,7 @@ Partial Public Class frmISI
                 Refresh_All(0)
 
             End If
+            frmAssessmentZurueckweisen.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -206,6 +207,7 @@ Partial Public Class frmISI
                 Refresh_All(0)
 
             End If
+            frmAssessmentWeitergabe.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -365,6 +365,7 @@ Partial Public Class frmISI
 
                 Refresh_All()
             End If
+            f.Dispose()
 
 
         Catch ex As Exception
@@ -502,6 +503,8 @@ Partial Public Class frmISI
     Private Sub ctxMenuPruefschritt_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles ctxMenuPruefschritt.Opening
         If Me.C1Daten.Splits(0).Rows.Count < 1 Then
             Me.ctxMenuPruefschritt.Visible = False
+            e.Cancel = True
+            Exit Sub
         Else
             Me.ctxMenuPruefschritt.Visible = True
 
