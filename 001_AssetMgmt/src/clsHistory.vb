@@ -170,9 +170,10 @@ Public Class clsHistory
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
 
         Neuer_Datensatz = True

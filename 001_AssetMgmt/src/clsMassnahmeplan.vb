@@ -197,9 +197,10 @@ Public Class clsMassnahmeplan
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
         Neuer_Datensatz = True
         Return iMassnahmeplanNr.Value

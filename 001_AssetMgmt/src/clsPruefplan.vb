@@ -190,9 +190,10 @@ Public Class clspruefplan
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
         Neuer_Datensatz = True
         Return iPruefplanNr.Value

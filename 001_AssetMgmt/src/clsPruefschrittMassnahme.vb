@@ -138,9 +138,10 @@ Public Class clsPruefschrittMassnahme
         Try
             Globals.conn.OpenConnection()
             Insert()
-            Globals.conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            Globals.conn.CloseConnection(True)
         End Try
 
         Me.Neuer_Datensatz = True

@@ -130,9 +130,10 @@ Public Class clsPruefschrittNotiz
         Try
             conn.OpenConnection()
             Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
 
         Neuer_Datensatz = True

@@ -133,9 +133,10 @@ Inherits AssetMgmt.DB.clsPruefSchrittResultat
         Try
             conn.OpenConnection()
             MyBase.Insert()
-            conn.CloseConnection(True)
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            conn.CloseConnection(True)
         End Try
         ' Save_Data and both delete methods reset this flag to False.
         Neuer_Datensatz = True
