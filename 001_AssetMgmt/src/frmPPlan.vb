@@ -41,6 +41,10 @@ Public Class frmPPlan
         MyBase.Dispose()
     End Sub
 
+    Private Sub frmPPlan_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        evh = Nothing
+    End Sub
+
     ''' <summary>
     ''' Returns True when the caller may go on discarding the current state. "No" also clears the
     ''' flag. Only Cancel or an unexpected answer returns False.
