@@ -117,6 +117,7 @@ Public Class AdminTests
         Anmelden()
         Dim quelle = IO.Path.GetTempFileName(), ziel = IO.Path.GetTempFileName()
         IO.File.WriteAllBytes(quelle, {1, 2, 3, 250})
+        IO.File.WriteAllBytes(ziel, {9, 9, 9, 9, 9, 9})
         Dim doc As New QUAVAREL.VV.Utils.MyDocMgmt
         Dim nr = 9000 + Now.Second
         doc.Save_RptDatei(nr, quelle)

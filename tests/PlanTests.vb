@@ -92,6 +92,7 @@ Public Class PlanTests
             K(d, "btnNeueZuordnung_Click")
             Dim iPlan = d.Pruefplannr
             Assert.True(iPlan > 0)
+            Assert.Equal(iPlan, d.DokumenteAllgemein.ThemaNr)
             ' Filter auf die eigene Vorgabe, Suche nach der Definition, Blättern
             d.tsCbxFilter.Text = m_sName
             K(d, "tsCbxFilter_SelectedIndexChanged")
@@ -241,9 +242,11 @@ Public Class PlanTests
             K(b, "TSBtnSave_Click")
             Assert.Equal("Resultat " & m_sName, Wert("SELECT MassnahmeResultat" & sMassnahme))
             Assert.True(Zeile(l, 2, iNr))
-            ' Prüfung abgeschlossen: Status 3
+            ' Prüfung abgeschlossen mit geändertem Resultat: Status 3, das Resultat gespeichert
+            b.txtBeschreibung.Text = "geprüft " & m_sName
             Dialog(Sub() K(b, "btnPruefungabgeschlossen_Click"))
             Assert.Equal(3, CInt(Wert("SELECT StatusNr" & sMassnahme)))
+            Assert.Equal("geprüft " & m_sName, Wert("SELECT MassnahmeResultat" & sMassnahme))
             ' Weiterleiten an Mitarbeiter 2: Status 2, Notiz und History
             Assert.True(Zeile(l, 3, iNr))
             Dialog(Sub() K(l, "WeiterleitenToolStripMenuItem_Click"), AddressOf Weitergabe)
