@@ -43,7 +43,7 @@ Public Class DataLayerTests
         Assert.Equal(0, o.SelectOne().Rows.Count)
     End Sub
 
-    ' Issue 5: eine Klasse mit IDENTITY-Schlüssel auf eigener Verbindung und auf Globals.conn.
+    ' Eine Klasse mit IDENTITY-Schlüssel auf eigener Verbindung und auf Globals.conn.
     <Theory, InlineData(False), InlineData(True)>
     Public Sub Generierte_Klasse_lokal_und_ueber_Provider(bProvider As Boolean)
         Dim o As New AssetMgmt.DB.clsMassnahme
@@ -55,7 +55,7 @@ Public Class DataLayerTests
         End Try
     End Sub
 
-    ' Issue 10: jede generierte Klasse jedes Teils.
+    ' Jede generierte Klasse jedes Teils.
     <Theory, InlineData("AssetMgmt"), InlineData("_FRReporting"), InlineData("ThemenDokumente")>
     Public Sub Alle_generierten_Klassen(sTeil As String)
         Dim asm = Assembly.Load(If(sTeil = "_FRReporting", "FRReporting", sTeil))
@@ -65,7 +65,7 @@ Public Class DataLayerTests
         Next
     End Sub
 
-    ' Issue 11, Listen: jede Nachschlageliste hat den Schlüssel und die Bezeichnung, die ihre Combos
+    ' Listen: jede Nachschlageliste hat den Schlüssel und die Bezeichnung, die ihre Combos
     ' binden; Status kommen auch ohne Sortierangabe als 1..N (die Bäume zählen nach Nummer).
     <Fact>
     Public Sub Stammdaten_liefern_Schluessel_und_Bezeichnung()
@@ -84,14 +84,14 @@ Public Class DataLayerTests
         Next
     End Sub
 
-    ' Issue 11, Aktionen: sp_get_dbkey zählt je Tabelle weiter, gleich in welcher Schreibweise sie kommt.
+    ' Aktionen: sp_get_dbkey zählt je Tabelle weiter, gleich in welcher Schreibweise sie kommt.
     <Fact>
     Public Sub Schluessel_je_Tabelle()
         Dim k As New AssetMgmt.DB.clsMyKey_Tabelle
         Assert.Equal(k.get_dbkey("Massnahmeplan") + 1, k.get_dbkey("massnahmeplan"))
     End Sub
 
-    ' Issue 11, Berichte: der Baum trägt jeden Bericht unter seiner Gruppe; jeder Bericht hat
+    ' Berichte: der Baum trägt jeden Bericht unter seiner Gruppe; jeder Bericht hat
     ' Parameter, seine Wertelisten haben KeyValue, und sein SQL (SP, VIEW, SQL) liefert Daten.
     <Fact>
     Public Sub Berichte_Baum_Parameter_und_Daten()
@@ -109,7 +109,7 @@ Public Class DataLayerTests
         Next
     End Sub
 
-    ' Issue 11, Dokumente: ein Schritt erbt auch die Dokumente der Definitionen seines Plans (DokTypeImage 2)
+    ' Dokumente: ein Schritt erbt auch die Dokumente der Definitionen seines Plans (DokTypeImage 2)
     ' und ihrer Vorgaben (1).
     <Fact>
     Public Sub Schritt_erbt_Dokumente_der_Definitionen_und_Vorgaben()
