@@ -228,7 +228,7 @@ Public Class MassnahmeDetailBearbeitung
         ' uses the logged-in employee and the application temp path.
         DokumenteAllgemein.ConnectionString = Globals.sConnectionString
         DokumenteAllgemein.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
-        DokumenteAllgemein.Doktype = 8
+        DokumenteAllgemein.Doktype = ThemenDokumente.DocumentType.Massnahme
         DokumenteAllgemein.ThemaNr = Massnahmenr
         DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
         DokumenteAllgemein.Refresh_Dokumente()

@@ -393,7 +393,7 @@ Public Class PruefschrittDetailsBearbeitung
             ' Each document panel is keyed by Doktype plus ThemaNr. Findings use 5 with the
             ' selected finding's number, general documents use 4 with the step, and measures use 6
             ' with the measure.
-            DokumenteFindings.Doktype = 5
+            DokumenteFindings.Doktype = ThemenDokumente.DocumentType.Finding
             DokumenteFindings.ThemaNr = Me.C1Findings.Columns("Pruefschrittfindingnr").Value
             DokumenteFindings.Refresh_Dokumente()
 
@@ -409,7 +409,7 @@ Public Class PruefschrittDetailsBearbeitung
             DokumenteAllgemein.ConnectionString = Globals.sConnectionString
             DokumenteAllgemein.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
             DokumenteAllgemein.Init()
-            DokumenteAllgemein.Doktype = 4
+            DokumenteAllgemein.Doktype = ThemenDokumente.DocumentType.Pruefschritt
             DokumenteAllgemein.ThemaNr = Pruefschrittnr
             DokumenteAllgemein.Refresh_Dokumente()
             DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
@@ -454,7 +454,7 @@ Public Class PruefschrittDetailsBearbeitung
                 DokumenteMassnahmen.ConnectionString = Globals.sConnectionString
                 DokumenteMassnahmen.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
                 DokumenteMassnahmen.Init()
-                DokumenteMassnahmen.Doktype = 6
+                DokumenteMassnahmen.Doktype = ThemenDokumente.DocumentType.Pruefschrittmassnahme
                 DokumenteMassnahmen.ThemaNr = Me.C1Massnahmen.Columns("Pruefschrittmassnahmenr").Value
                 DokumenteMassnahmen.Refresh_Dokumente()
                 DokumenteMassnahmen.TempFilePath = Globals.clsapplication.sTmp_filepath.Value

@@ -39,7 +39,7 @@ Partial Public Class frmISI
             DokumenteMassnahmen.ConnectionString = sConnectionString
             DokumenteMassnahmen.Mitarbeiternr = clsmitarbeiter.iMitarbeiternr
             DokumenteMassnahmen.Init()
-            DokumenteMassnahmen.Doktype = 6
+            DokumenteMassnahmen.Doktype = ThemenDokumente.DocumentType.Pruefschrittmassnahme
             DokumenteMassnahmen.ThemaNr = C1Massnahmen.Columns("Pruefschrittmassnahmenr").Value
             DokumenteMassnahmen.Refresh_Dokumente()
             DokumenteMassnahmen.TempFilePath = clsapplication.sTmp_filepath
@@ -89,7 +89,7 @@ Partial Public Class frmISI
         Try
             DokumenteDefinition.ConnectionString = sConnectionString
             DokumenteDefinition.Mitarbeiternr = clsmitarbeiter.iMitarbeiternr
-            DokumenteDefinition.Doktype = 2
+            DokumenteDefinition.Doktype = ThemenDokumente.DocumentType.VorgabeDefinition
             Try
                 DokumenteDefinition.ThemaNr = C1Vorgaben.Columns("VorgabeDefinitionNr").Value
             Catch ex As Exception

@@ -359,7 +359,7 @@ Partial Public Class frmISI
                 ' same person, but a message is sent only if the responsible person actually
                 ' changed.
                 If iOldverantwortungnr <> Pruefschritt.iAktueller_Verantwortlicher.Value Then
-                    Pruefschritt.Insert_Message(1, Pruefschritt.iPruefschrittNr.Value, Pruefschritt.iAktueller_Verantwortlicher.Value, iOldverantwortungnr, f.txtNotiz.Text)
+                    Pruefschritt.Insert_Message(KnotenNotizTyp.Assessment, Pruefschritt.iPruefschrittNr.Value, Pruefschritt.iAktueller_Verantwortlicher.Value, iOldverantwortungnr, f.txtNotiz.Text)
                 End If
 
 
@@ -604,7 +604,7 @@ Partial Public Class frmISI
             ' Dokumente des Pruefschrittes anzeigen
             Me.DokumenteResultat.Init()
             ' Document type 4 is keyed by the step number, and type 5 below by the finding number.
-            Me.DokumenteResultat.Doktype = 4
+            Me.DokumenteResultat.Doktype = ThemenDokumente.DocumentType.Pruefschritt
             Me.DokumenteResultat.ThemaNr = Me.C1Daten.Columns("Pruefschrittnr").Value
             Me.DokumenteResultat.Refresh_Dokumente()
             Me.DokumenteResultat.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
@@ -631,7 +631,7 @@ Partial Public Class frmISI
 
             ' Dokumente des Findings anzeigen
             Me.DokumenteFindings.Init()
-            Me.DokumenteFindings.Doktype = 5
+            Me.DokumenteFindings.Doktype = ThemenDokumente.DocumentType.Finding
             Me.DokumenteFindings.ThemaNr = Me.C1Findings.Columns("Pruefschrittfindingnr").Value
             Me.DokumenteFindings.Refresh_Dokumente()
             Me.DokumenteFindings.TempFilePath = Globals.clsapplication.sTmp_filepath.Value

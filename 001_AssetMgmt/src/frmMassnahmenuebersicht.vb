@@ -33,7 +33,7 @@ Public Class frmMassnahmenuebersicht
         Me.DokumenteAllgemein.Show_Toolbar = False
         Me.DokumenteAllgemein.ConnectionString = Globals.sConnectionString
         Me.DokumenteAllgemein.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
-        Me.DokumenteAllgemein.Doktype = 7
+        Me.DokumenteAllgemein.Doktype = ThemenDokumente.DocumentType.Massnahmeplan
         Me.DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
 
         Me.TreeUebersicht.Nodes.Clear()

@@ -316,7 +316,7 @@ skipadd:
             Me.DokumenteAllgemein.Show_Toolbar = False
             Me.DokumenteAllgemein.ConnectionString = AssetMgmt.Globals.sConnectionString
             Me.DokumenteAllgemein.Mitarbeiternr = AssetMgmt.Globals.clsmitarbeiter.iMitarbeiternr.Value
-            Me.DokumenteAllgemein.Doktype = 7
+            Me.DokumenteAllgemein.Doktype = ThemenDokumente.DocumentType.Massnahmeplan
             ' Documents are looked up by this document type together with the measure's
             ' massnahmeplannr.
             Me.DokumenteAllgemein.ThemaNr = Me.C1Daten.Columns("massnahmeplannr").Value

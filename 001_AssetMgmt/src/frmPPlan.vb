@@ -273,7 +273,7 @@ Public Class frmPPlan
             DokumenteAllgemein.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
             ' The documents control uses document type 3 and is keyed by the plan number, so it
             ' lists the selected plan's documents.
-            DokumenteAllgemein.Doktype = 3
+            DokumenteAllgemein.Doktype = ThemenDokumente.DocumentType.Pruefplan
             DokumenteAllgemein.ThemaNr = CType(C1Daten.Columns("PruefplanNr").Value, Integer)
             DokumenteAllgemein.Refresh_Dokumente()
             DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value

@@ -243,7 +243,7 @@ Public Class frmPruefplanDetail
 
         DokumenteAllgemein.ConnectionString = Globals.sConnectionString
         DokumenteAllgemein.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
-        DokumenteAllgemein.Doktype = 3
+        DokumenteAllgemein.Doktype = ThemenDokumente.DocumentType.Pruefplan
         DokumenteAllgemein.ThemaNr = Me.Pruefplannr
         DokumenteAllgemein.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
         DokumenteAllgemein.Refresh_Dokumente()

@@ -360,7 +360,7 @@ Partial Public Class frmPruefschrittUebersicht
                 ' one. Forwarding to the same person saves the note and history but sends no
                 ' message.
                 If verant <> Pruefschritt.iAktueller_Verantwortlicher.Value Then
-                    Pruefschritt.Insert_Message(1, Pruefschritt.iPruefschrittNr.Value, Pruefschritt.iAktueller_Verantwortlicher.Value, verant, frm.txtNotiz.Text)
+                    Pruefschritt.Insert_Message(KnotenNotizTyp.Assessment, Pruefschritt.iPruefschrittNr.Value, Pruefschritt.iAktueller_Verantwortlicher.Value, verant, frm.txtNotiz.Text)
                 End If
                 Refresh_All()
 

@@ -76,7 +76,7 @@ Partial Public Class frmPruefschrittUebersicht
             DokumenteResultat.ConnectionString = sConnectionString
             DokumenteResultat.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
             DokumenteResultat.Init()
-            DokumenteResultat.Doktype = 4
+            DokumenteResultat.Doktype = ThemenDokumente.DocumentType.Pruefschritt
             DokumenteResultat.ThemaNr = C1Daten.Columns("Pruefschrittnr").Value
             DokumenteResultat.Refresh_Dokumente()
             DokumenteResultat.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
@@ -96,7 +96,7 @@ Partial Public Class frmPruefschrittUebersicht
             DokumenteFindings.ConnectionString = sConnectionString
             DokumenteFindings.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
             DokumenteFindings.Init()
-            DokumenteFindings.Doktype = 5
+            DokumenteFindings.Doktype = ThemenDokumente.DocumentType.Finding
             DokumenteFindings.ThemaNr = C1Findings.Columns("Pruefschrittfindingnr").Value
             DokumenteFindings.Refresh_Dokumente()
             DokumenteFindings.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
@@ -143,7 +143,7 @@ Partial Public Class frmPruefschrittUebersicht
             DokumenteMassnahmen.ConnectionString = sConnectionString
             DokumenteMassnahmen.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
             DokumenteMassnahmen.Init()
-            DokumenteMassnahmen.Doktype = 6
+            DokumenteMassnahmen.Doktype = ThemenDokumente.DocumentType.Pruefschrittmassnahme
             DokumenteMassnahmen.ThemaNr = C1Massnahmen.Columns("Pruefschrittmassnahmenr").Value
             DokumenteMassnahmen.Refresh_Dokumente()
             DokumenteMassnahmen.TempFilePath = Globals.clsapplication.sTmp_filepath.Value
@@ -182,7 +182,7 @@ Partial Public Class frmPruefschrittUebersicht
             DokumenteDefinition.Show_Toolbar = True
             DokumenteDefinition.ConnectionString = sConnectionString
             DokumenteDefinition.Mitarbeiternr = Globals.clsmitarbeiter.iMitarbeiternr.Value
-            DokumenteDefinition.Doktype = 2
+            DokumenteDefinition.Doktype = ThemenDokumente.DocumentType.VorgabeDefinition
             ' ThemaNr falls back to -1 when the row has no readable definition number.
             Try
                 DokumenteDefinition.ThemaNr = C1Vorgaben.Columns("VorgabeDefinitionNr").Value

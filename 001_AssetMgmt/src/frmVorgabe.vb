@@ -485,7 +485,7 @@ Public Class frmVorgabe
     Sub Refresh_Details()
         DokumenteAllgemein.ConnectionString = sConnectionString
         DokumenteAllgemein.Mitarbeiternr = clsmitarbeiter.iMitarbeiternr.Value
-        DokumenteAllgemein.Doktype = 1
+        DokumenteAllgemein.Doktype = ThemenDokumente.DocumentType.Vorgabe
         DokumenteAllgemein.ThemaNr = C1Daten.Columns("vorgabeid").Value
         DokumenteAllgemein.Refresh_Dokumente()
         DokumenteAllgemein.TempFilePath = clsapplication.sTmp_filepath.Value
@@ -644,7 +644,7 @@ Public Class frmVorgabe
             DokumenteDefinition.Mitarbeiternr = clsmitarbeiter.iMitarbeiternr.Value
             ' Doktype 2 marks definition documents, while Refresh_Details uses 1 for entry
             ' documents.
-            DokumenteDefinition.Doktype = 2
+            DokumenteDefinition.Doktype = ThemenDokumente.DocumentType.VorgabeDefinition
             Try
                 DokumenteDefinition.ThemaNr = C2Daten.Columns("VorgabeDefinitionNr").Value
             Catch
