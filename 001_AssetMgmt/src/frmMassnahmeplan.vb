@@ -302,14 +302,14 @@ skipadd:
             Me.txtBezeichnung.Text = ""
             Me.txtGueltigbis.Text = ""
 
-            Me.txtPruefgegenstand.Text = Convert.ToString(Me.C1Daten.Columns("Pruefgegenstand").Value)
-            Me.txtPeriodizitaet.Text = Convert.ToString(Me.C1Daten.Columns("Periodizitaet").Value)
-            Me.txtPrioritaet.Text = Convert.ToString(Me.C1Daten.Columns("Prioritaet").Value)
-            Me.txtZeitpunkt.Text = Convert.ToString(Me.C1Daten.Columns("Zeitpunkt").Value)
-            Me.txtVerantwortlich.Text = Convert.ToString(Me.C1Daten.Columns("Verantwortung").Value)
-            Me.txtVerantwortungISI.Text = Convert.ToString(Me.C1Daten.Columns("Verantwortung_ISI").Value)
-            Me.txtBeschreibung.Text = Convert.ToString(Me.C1Daten.Columns("Beschreibung").Value)
-            Me.txtBezeichnung.Text = Convert.ToString(Me.C1Daten.Columns("Bezeichnung").Value)
+            Me.txtPruefgegenstand.Text = Me.C1Daten.Columns("Pruefgegenstand").Value & ""
+            Me.txtPeriodizitaet.Text = Me.C1Daten.Columns("Periodizitaet").Value & ""
+            Me.txtPrioritaet.Text = Me.C1Daten.Columns("Prioritaet").Value & ""
+            Me.txtZeitpunkt.Text = Me.C1Daten.Columns("Zeitpunkt").Value & ""
+            Me.txtVerantwortlich.Text = Me.C1Daten.Columns("Verantwortung").Value & ""
+            Me.txtVerantwortungISI.Text = Me.C1Daten.Columns("Verantwortung_ISI").Value & ""
+            Me.txtBeschreibung.Text = Me.C1Daten.Columns("Beschreibung").Value & ""
+            Me.txtBezeichnung.Text = Me.C1Daten.Columns("Bezeichnung").Value & ""
             Me.txtGueltigbis.Text = Me.C1Daten.Columns("Gueltig_bis").Value & ""
 
             'Dokumente zuweisen

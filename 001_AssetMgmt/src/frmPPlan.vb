@@ -257,16 +257,16 @@ Public Class frmPPlan
             txtBezeichnung.Text = ""
             txtGueltigbis.Text = ""
 
-            txtPruefgegenstand.Text = CellText(C1Daten.Columns("Pruefgegenstand").Value)
-            txtPeriodizitaet.Text = CellText(C1Daten.Columns("Periodizitaet").Value)
-            txtPrioritaet.Text = CellText(C1Daten.Columns("Prioritaet").Value)
-            txtZeitpunkt.Text = CellText(C1Daten.Columns("Zeitpunkt").Value)
-            txtVerantwortlich.Text = CellText(C1Daten.Columns("Verantwortung").Value)
-            txtVerantwortungISI.Text = CellText(C1Daten.Columns("Verantwortung_ISI").Value)
-            txtVerantwortlichPlan.Text = CellText(C1Daten.Columns("VerantwortungPlan").Value)
-            txtBeschreibung.Text = CellText(C1Daten.Columns("Beschreibung").Value)
-            txtBezeichnung.Text = CellText(C1Daten.Columns("Bezeichnung").Value)
-            txtGueltigbis.Text = CellText(C1Daten.Columns("Gueltig_bis").Value)
+            txtPruefgegenstand.Text = C1Daten.Columns("Pruefgegenstand").Value & ""
+            txtPeriodizitaet.Text = C1Daten.Columns("Periodizitaet").Value & ""
+            txtPrioritaet.Text = C1Daten.Columns("Prioritaet").Value & ""
+            txtZeitpunkt.Text = C1Daten.Columns("Zeitpunkt").Value & ""
+            txtVerantwortlich.Text = C1Daten.Columns("Verantwortung").Value & ""
+            txtVerantwortungISI.Text = C1Daten.Columns("Verantwortung_ISI").Value & ""
+            txtVerantwortlichPlan.Text = C1Daten.Columns("VerantwortungPlan").Value & ""
+            txtBeschreibung.Text = C1Daten.Columns("Beschreibung").Value & ""
+            txtBezeichnung.Text = C1Daten.Columns("Bezeichnung").Value & ""
+            txtGueltigbis.Text = C1Daten.Columns("Gueltig_bis").Value & ""
 
             DokumenteAllgemein.Show_Toolbar = False
             DokumenteAllgemein.ConnectionString = Globals.sConnectionString
@@ -284,11 +284,6 @@ Public Class frmPPlan
 
         End Try
     End Sub
-
-    Private Function CellText(ByVal value As Object) As String
-        If IsDBNull(value) Then Return ""
-        Return CStr(value)
-    End Function
 
     Private Sub TSBtnAddNew_Click(sender As Object, e As EventArgs) Handles TSBtnAddNew.Click
         Dim frmDetail As New frmPruefplanDetail
