@@ -6,7 +6,7 @@ Public Class frmSysadminMenu
     Const CtrlMask As Byte = 8
     ''' <summary>
     ''' Holds the ids of deleted entries up to the next save. Slot 0 stays unused because the
-    ''' counter is raised before each store, so at most 50 deletions fit.
+    ''' counter is raised before each store; past 50 deletions the array grows.
     ''' </summary>
     Dim todelete(50) As Integer
     Dim itodelete As Integer
@@ -42,13 +42,14 @@ Public Class frmSysadminMenu
         Dim nodeName As String
         Dim aktknoten As New TreeNode
         Dim neuknoten As New TreeNode
+        If SysMenuTree.SelectedNode Is Nothing Then Exit Sub
         nodeName = InputBox(msg.Get_Meldungstext(100))
         If nodeName = "" Then
             Exit Sub
         End If
 
         aktknoten = SysMenuTree.SelectedNode
-        ' Requires a selected node, which becomes the parent of the new entry.
+        ' The selected node becomes the parent of the new entry.
         neuknoten = aktknoten.Nodes.Add(nodeName)
         With neuknoten
             ' Tag 0 marks an entry not yet in the database. ListNodeSave inserts it and writes the
@@ -78,10 +79,12 @@ Public Class frmSysadminMenu
 
         aktknoten = SysMenuTree.SelectedNode
 
-        If Not SysMenuTree.SelectedNode Is Nothing Then
+        ' The root stays: saving starts from it.
+        If Not SysMenuTree.SelectedNode Is Nothing AndAlso Not aktknoten.Parent Is Nothing Then
             vorknoten = aktknoten.Parent
             If msg.Show_MessageYesNo(101) = MsgBoxResult.Yes Then
                 itodelete = itodelete + 1
+                If itodelete > UBound(todelete) Then ReDim Preserve todelete(itodelete)
                 ' The id is kept before Remove so the database row can still be deleted when the
                 ' menu is saved.
                 todelete(itodelete) = aktknoten.Tag
@@ -245,7 +248,9 @@ Public Class frmSysadminMenu
 
     ''' <summary>
     ''' A move is done by adding a clone under the target and then removing the original. The clone
-    ''' keeps the Tag, so the moved entry is saved as an update under its new parent.
+    ''' keeps the Tag, so the moved entry is saved as an update under its new parent. A copy and its
+    ''' children get Tag 0, so they are saved as new entries. A drop on empty tree area, or a move into
+    ''' the node itself or below it, does nothing.
     ''' </summary>
     Private Sub SysMenuTree_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SysMenuTree.DragDrop
         ' Retrieve the node from the drop.
@@ -263,9 +268,14 @@ Public Class frmSysadminMenu
             Dim _
                tnTarget As TreeNode = _
                    CType(sender, TreeView).GetNodeAt(targetPoint)
+            Dim tnPruef As TreeNode = tnTarget
+            Do While Not tnPruef Is Nothing AndAlso Not tnPruef Is tnMovingNode
+                tnPruef = tnPruef.Parent
+            Loop
+            If tnTarget Is Nothing OrElse (Not tnPruef Is Nothing AndAlso Not ((e.KeyState And CtrlMask) = CtrlMask)) Then Exit Sub
 
             ' Add a copy of the existing node as a child of the drop target node.
-            tnTarget.Nodes.Add(CType(tnMovingNode.Clone(), TreeNode))
+            Dim iKopie As Integer = tnTarget.Nodes.Add(CType(tnMovingNode.Clone(), TreeNode))
 
             ' Expand target node.
             tnTarget.Expand()
@@ -274,8 +284,17 @@ Public Class frmSysadminMenu
             If Not ((e.KeyState And CtrlMask) = CtrlMask) Then
                 ' Remove the existing node if not copying the existing node.
                 tnMovingNode.Remove()
+            Else
+                Als_neu_markieren(tnTarget.Nodes(iKopie))
             End If
         End If
+    End Sub
+
+    Private Sub Als_neu_markieren(ByVal tn As TreeNode)
+        tn.Tag = 0
+        For Each tnKind As TreeNode In tn.Nodes
+            Als_neu_markieren(tnKind)
+        Next
     End Sub
 
     Private Sub SpaltentitelGenerierenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpaltentitelGenerierenToolStripMenuItem.Click
