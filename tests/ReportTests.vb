@@ -143,17 +143,18 @@ Public Class ReportTests
     End Sub
 
     ' Jeder Parametertyp des SP-Berichts "Assessments" filtert richtig (Schlüssel aus der Liste über F1,
-    ' Datum, Zeitraum, Ja/Nein); die Bedingung kommt im T-SQL-Text des Formulars an die Datenbank.
+    ' Datum um Mitternacht, Zeitraum, Ja/Nein); die Bedingung kommt im T-SQL-Text des Formulars an die Datenbank.
     <Fact>
     Public Sub Where_je_Parametertyp()
         Dim main = Anmelden()
-        Dim s As New AssetMgmt.db.clsPruefschritt With {.iStatusnr = 2, .iVerantwortlichNr = 3, .daTermin = Today.AddHours(9), .bAktiv = False}
+        Dim s As New AssetMgmt.db.clsPruefschritt With {.iStatusnr = 2, .iVerantwortlichNr = 3, .daTermin = Today, .bAktiv = False}
         Speichern(s)
         Dim f = Auswahl(main, 1)
         Dim sHeute = Today.ToString("dd.MM.yyyy")
         For Each fall In {({"Status", "=", "2"}, True), ({"Status", "<>", "2"}, False),
                           ({"Verantwortlich", "=", "3"}, True), ({"Verantwortlich", "<>", "3"}, False),
                           ({"Termin", "=", sHeute}, True), ({"Termin", ">", sHeute}, False), ({"Termin", "<", sHeute}, False),
+                          ({"Termin", "<>", sHeute}, False), ({"Termin", "<>", Today.AddDays(-1).ToString("dd.MM.yyyy")}, True),
                           ({"Termin im Zeitraum", "=", "aktuelles Jahr"}, True), ({"Termin im Zeitraum", "=", "letztes Jahr"}, False),
                           ({"Aktiv", "=", "Ja"}, False), ({"Aktiv", "=", "Nein"}, True)}
             f.BtnInitParam.PerformClick()
@@ -168,6 +169,10 @@ Public Class ReportTests
                 Ausloesen(f.cbvalue1, "OnKeyDown", New KeyEventArgs(Keys.F1))
                 Ausloesen(f.cbvalue1, "OnLeave", EventArgs.Empty)
                 Assert.Equal(fall.Item1(2), CStr(f.cbvalue1.SelectedValue))
+            Else
+                ' F1 ohne Werteliste lässt den Wert stehen
+                Ausloesen(f.cbvalue1, "OnKeyDown", New KeyEventArgs(Keys.F1))
+                Assert.Equal(fall.Item1(2), f.cbvalue1.Text)
             End If
             Assert.True(fall.Item2 = Nummern(Tabelle(f), "Pruefschrittnr").Contains(s.iPruefschrittNr.Value), String.Join(" ", fall.Item1))
         Next

@@ -519,10 +519,10 @@ Public Class FrmReportSelect
             Case "DATUM"
                 Select Case op
                     Case "="
-                        rettxt = fieldname & " >  convert(datetime,'" & value & " 00:00:00',104) and " & fieldname & " <  convert(datetime,'" & value & " 23:59:59',104)"
+                        rettxt = fieldname & " >=  convert(datetime,'" & value & " 00:00:00',104) and " & fieldname & " <=  convert(datetime,'" & value & " 23:59:59',104)"
                         '<> , einen Tag umgekehrt
                     Case "<>"
-                        rettxt = fieldname & " <  convert(datetime,'" & value & " 00:00:00',104) and " & fieldname & " >  convert(datetime,'" & value & " 23:59:59',104)"
+                        rettxt = "(" & fieldname & " <  convert(datetime,'" & value & " 00:00:00',104) or " & fieldname & " >  convert(datetime,'" & value & " 23:59:59',104))"
                     Case ">="
                         rettxt = fieldname & " " & op & " convert(datetime,'" & value & " 00:00:00',104)"
                     Case ">"
@@ -539,7 +539,7 @@ Public Class FrmReportSelect
                 Dim d As Date
                 d = value
                 d = DateAdd(DateInterval.Day, 1, d)
-                value = d.ToString
+                value = d.ToString("dd.MM.yyyy")
                 rettxt = fieldname & " " & op & " convert(datetime,'" & value & " 00:00:00',104)"
             Case "BOOLEAN"
                 If UCase(value) = "TRUE" Or UCase(value) = "JA" Then
@@ -987,7 +987,7 @@ Public Class FrmReportSelect
 
     Private Sub cbvalue1_KeyDown(sender As Object, e As KeyEventArgs) Handles cbvalue1.KeyDown
 
-        If e.KeyCode = Keys.F1 Then
+        If e.KeyCode = Keys.F1 AndAlso cbvalue1.DataSource IsNot Nothing Then
 
             Dim dt As New DataTable
             dt = cbvalue1.DataSource
