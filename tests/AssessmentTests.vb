@@ -229,6 +229,10 @@ Public Class AssessmentTests
             frm.TreeMassnahmen.SelectedNode = frm.TreeMassnahmen.Nodes(0)
             Assert.Matches("^Überfällige Massnahmen \(\d+\)$", frm.TreeMassnahmen.Nodes(2).Text)
             Assert.Contains(nr.ToString, Enumerable.Range(0, frm.C1Daten.Splits(0).Rows.Count).Select(Function(i) frm.C1Daten.Columns("Pruefschrittnr").CellText(i)))
+            ' Auswahl im Massnahmen-Baum aufgehoben: ein Zeilenwechsel zeigt weiter die Details
+            frm.TreeMassnahmen.SelectedNode = Nothing
+            frm.C1Daten.Bookmark = Enumerable.Range(0, frm.C1Daten.Splits(0).Rows.Count).First(Function(i) frm.C1Daten.Columns("Pruefschrittnr").CellText(i) = nr.ToString)
+            Assert.Equal("Testplan " & Schritt(nr).iPruefplanNr.Value, frm.txtBezeichnung.Text)
         End Using
     End Sub
     Private Shared Function Finding(sText As String) As Action(Of Form)

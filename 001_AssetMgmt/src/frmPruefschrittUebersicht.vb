@@ -263,7 +263,11 @@ Partial Public Class frmPruefschrittUebersicht
 
         End Try
 
-        Pruefschritt.Get_Massnahmen_Data(C1Daten, TreeMassnahmen.SelectedNode.Tag)
+        ' With no node selected the exception is swallowed and the grid stays as it is.
+        Try
+            Pruefschritt.Get_Massnahmen_Data(C1Daten, TreeMassnahmen.SelectedNode.Tag)
+        Catch
+        End Try
 
         Treeclciked = False
         refresh_all_Details()
