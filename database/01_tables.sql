@@ -681,9 +681,9 @@ CREATE TABLE `Dokument` (
   `Dokument` LONGBLOB,
   PRIMARY KEY (`DokumentNr`)
 );
--- Grid layouts (MyDocMgmt): 0 key (set by the database), 1 mitarbeiternr, 2 text, 3 layout bytes.
+-- Grid layouts (MyDocMgmt): 0 key (the profile number given), 1 mitarbeiternr, 2 text, 3 layout bytes.
 CREATE TABLE `profil` (
-  `profilnr` INT NOT NULL AUTO_INCREMENT,
+  `profilnr` INT NOT NULL,
   `mitarbeiternr` INT,
   `bezeichnung` VARCHAR(255),
   `layout` LONGBLOB,

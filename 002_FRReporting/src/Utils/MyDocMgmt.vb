@@ -49,6 +49,7 @@ Namespace Utils
                 If DataSet.Tables(0).Rows.Count = 0 Then
                     DataRow = DataSet.Tables(0).NewRow()
                     'Insert
+                    DataRow(0) = Profilnr
                     DataRow(1) = Mitarbeiternr
                     DataRow(2) = ""
                     ' Only grid 1 has a column. Any other GridNo still saves the row and returns
@@ -118,6 +119,8 @@ Namespace Utils
                 Return True
             Catch ex As Exception
                 Return False
+            Finally
+                DBConn.Close()
             End Try
         End Function
         Public Function Get_Layout(ByRef c1data As C1TrueDBGrid, ByVal GridNo As Integer, ByVal Profilnr As Integer) As Boolean
@@ -329,7 +332,7 @@ Namespace Utils
 
             Catch ex As Exception
                 MsgBox(ex.Message)
-                Save_RptDatei = False
+                Save_RptDatei = ""
                 Exit Function
             End Try
 
@@ -415,6 +418,7 @@ Namespace Utils
                 BinFile = Nothing
 
             Catch e As System.Exception
+                DBConn.Close()
                 Get_RptDatei = ""
                 Exit Function
             End Try

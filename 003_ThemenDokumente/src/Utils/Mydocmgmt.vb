@@ -41,6 +41,7 @@ Public Class MyDocMgmt
 			Dim dr As DataRow
 			If ds.Tables(0).Rows.Count = 0 Then
 				dr = ds.Tables(0).NewRow
+				dr.Item(0) = Profilnr
 				dr.Item(1) = Mitarbeiternr
 				dr.Item(2) = ""
 				Select Case GridNo
@@ -102,6 +103,8 @@ Public Class MyDocMgmt
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            conn.Close()
         End Try
 	End Function
 	
@@ -293,7 +296,7 @@ Public Class MyDocMgmt
 			End If
 		Catch ex As Exception
 			MsgBox(ex.Message)
-			Return False
+			Return ""
 		End Try
 		fs = Nothing
 		scb = Nothing

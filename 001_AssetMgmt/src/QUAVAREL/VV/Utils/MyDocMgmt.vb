@@ -22,6 +22,7 @@ Namespace QUAVAREL.VV.Utils
 
                 If ds.Tables(0).Rows.Count = 0 Then
                     myDr = ds.Tables(0).NewRow()
+                    myDr.Item(0) = Profilnr
                     myDr.Item(1) = clsmitarbeiter.iMitarbeiternr.Value
                     myDr.Item(2) = ""
                     Select Case GridNo
