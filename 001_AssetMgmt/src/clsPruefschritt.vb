@@ -164,13 +164,13 @@ Public Class clsPruefschritt
         daMutiert_am = Now
         iMutierer = clsmitarbeiter.iMitarbeiternr
         cpMainConnectionProvider = conn
-        ' An insert error only shows a message box. Neuer_Datensatz is still set and the step
-        ' number is still returned.
+        ' An insert error shows a message box and returns 0; Neuer_Datensatz is not set.
         Try
             conn.OpenConnection()
             Insert()
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Function
         Finally
             conn.CloseConnection(True)
         End Try

@@ -132,6 +132,7 @@ Public Class clsPruefschrittNotiz
             Insert()
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Function
         Finally
             conn.CloseConnection(True)
         End Try
