@@ -176,6 +176,14 @@ Public Class ReportTests
             End If
             Assert.True(fall.Item2 = Nummern(Tabelle(f), "Pruefschrittnr").Contains(s.iPruefschrittNr.Value), String.Join(" ", fall.Item1))
         Next
+        ' Zeile 2 löschen: Zeile 3 bleibt im Filter; ein Klick neben die Knoten lässt den Bericht gewählt
+        f.BtnInitParam.PerformClick()
+        Zeile(f, 1, "Termin", "=", sHeute, "und")
+        Zeile(f, 2, "Aktiv", "=", "Nein", "und")
+        Zeile(f, 3, "Aktiv", "=", "Ja")
+        f.BtnParamDel1.PerformClick()
+        Ausloesen(f.TreeAuswertungen, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, f.TreeAuswertungen.ClientSize.Height - 2, 0))
+        Assert.DoesNotContain(s.iPruefschrittNr.Value, Nummern(Tabelle(f), "Pruefschrittnr"))
         main.Close()
     End Sub
 

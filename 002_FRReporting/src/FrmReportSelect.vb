@@ -98,7 +98,7 @@ Public Class FrmReportSelect
                 selectPoint.Y = .Y
                 selectPoint.X = .X
             End With
-            Me.TreeAuswertungen.SelectedNode = Me.TreeAuswertungen.GetNodeAt(selectPoint)
+            If Not Me.TreeAuswertungen.GetNodeAt(selectPoint) Is Nothing Then Me.TreeAuswertungen.SelectedNode = Me.TreeAuswertungen.GetNodeAt(selectPoint)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -663,7 +663,7 @@ Public Class FrmReportSelect
         Next
 
         CtrlList.Clear()
-        Call GetControl(Me, "cbandor" & s, CtrlList)
+        Call GetControl(Me, "cbandor" & (s - 1), CtrlList)
         For Each c As ComboBox In CtrlList
             c.Text = ""
         Next
