@@ -76,6 +76,9 @@ Public Class DocumentTests
         ' Drag and Drop einer Datei
         Dim sDrop = Datei("drop.txt", "fallen gelassen")
         Dialoge(Dialog(Sub(f)
+                           ' erst Hyperlink, dann wieder Dokument gewählt: die Datei wird doch gespeichert
+                           f.cboxDokumenttyp.Text = "Hyperlink"
+                           f.cboxDokumenttyp.Text = "Dokument"
                        End Sub))
         Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {sDrop}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
         Ausloesen(d.C1Dokumente, "OnDragDrop", e)

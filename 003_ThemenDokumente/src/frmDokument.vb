@@ -488,6 +488,7 @@ Public Class frmDokument
             Else
                 Me.pnlDokument.Visible = True
                 Me.pnlHyperlink.Visible = False
+                If Me.cbboxSpeicherung.SelectedValue = 3 Then Me.cbboxSpeicherung.SelectedValue = 1
                 Me.Height = Me.ToolStrip1.Height + Me.Panel1.Height + Me.pnlDokument.Height + Me.MenuStrip1.Height + 20
             End If
         Catch
