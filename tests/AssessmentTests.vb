@@ -203,6 +203,11 @@ Public Class AssessmentTests
         ma.iVerantwortungNr = 2
         ma.daTermin = Now.AddDays(5)
         ma.Save_Data()
+        Dim ma2 As New clsPruefschrittMassnahme
+        ma2.Add_New()
+        ma2.iPruefschrittfindingnr = fi.iPruefschrittfindingNr
+        ma2.sKurzbeschreibung = "Massnahme 2"
+        ma2.Save_Data()
         Dim no As New clsPruefschrittNotiz
         no.Add_New()
         no.iPruefschrittnr = nr
@@ -218,6 +223,9 @@ Public Class AssessmentTests
             Assert.Equal("Muster Hans", frm.txtAktuellVerantwortlich.Text)
             Assert.Equal("Feststellung", frm.txtfindingbezeichnung.Text)
             Assert.Equal("Massnahme", frm.C1Massnahmen.Columns("Kurzbeschreibung").Value)
+            ' eine andere Massnahme wählen zeigt deren Dokumente
+            frm.C1Massnahmen.Bookmark = If(frm.C1Massnahmen.Columns("Kurzbeschreibung").CellText(0) = "Massnahme 2", 0, 1)
+            Assert.Equal(ma2.iPruefschrittmassnahmeNr.Value, frm.DokumenteMassnahmen.ThemaNr)
             Assert.Equal("Notiz", frm.C1Notiz.Columns("Notiz").Value)
             Assert.Equal("Eintrag", frm.C1History.Columns("Beschreibung").Value)
             Assert.Equal(nr, frm.DokumenteResultat.ThemaNr)
@@ -433,6 +441,18 @@ Public Class AssessmentTests
     Public Sub J6_Assessment_Uebersicht()
         Anmelden(1)
         Dim nr = Neuer_Pruefschritt()
+        Dim fi As New clsFinding
+        fi.Add_New()
+        fi.iPruefschrittresultatnr = nr
+        fi.Save_Data()
+        Dim rs As New clsPruefschrittResultat
+        rs.Add_New(nr)
+        For i = 1 To 2
+            Dim ma As New clsPruefschrittMassnahme
+            ma.Add_New()
+            ma.iPruefschrittfindingnr = fi.iPruefschrittfindingNr
+            ma.Save_Data()
+        Next
         Using isi As New frmISI
             isi.Show()
             ' wer zuteilen darf, hat die Dokument-Werkzeugleisten
@@ -441,6 +461,9 @@ Public Class AssessmentTests
             Assert.Matches("^Offen \(\d+\)$", isi.TreeUebersicht.SelectedNode.Text)
             Assert.Equal("Testplan " & Schritt(nr).iPruefplanNr.Value, isi.txtBezeichnung.Text)
             Assert.Equal("Meier Anna", isi.txtVerantwortungISI.Text)
+            ' die zweite Massnahme wählen zeigt deren Dokumente
+            isi.C1Massnahmen.Bookmark = 1
+            Assert.Equal(CInt(isi.C1Massnahmen.Columns("Pruefschrittmassnahmenr").CellText(1)), isi.DokumenteMassnahmen.ThemaNr)
             Dialoge(Weitergabe(4, "zugeteilt"))
             isi.AssessmentZuteilenToolStripMenuItem.PerformClick()
             Assert.Equal({1, 4}, Stand(nr))

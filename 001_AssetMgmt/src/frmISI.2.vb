@@ -67,6 +67,7 @@ Partial Public Class frmISI
         Catch ex As Exception
 
         End Try
+        Refresh_Massnahmen_Dokument()
 
     End Sub
 #End Region

@@ -165,6 +165,7 @@ Partial Public Class frmPruefschrittUebersicht
             txtMassnahmeResultat.Text = C1Massnahmen.Columns("MassnahmeResultat").Value
         Catch
         End Try
+        Refresh_Massnahmen_Dokument()
     End Sub
     ''' <summary>
     ''' These boxes are not cleared first. A failed read leaves the remaining fields showing the
