@@ -98,7 +98,8 @@ Public Class FrmReportSelect
                 selectPoint.Y = .Y
                 selectPoint.X = .X
             End With
-            If Not Me.TreeAuswertungen.GetNodeAt(selectPoint) Is Nothing Then Me.TreeAuswertungen.SelectedNode = Me.TreeAuswertungen.GetNodeAt(selectPoint)
+            Dim Knoten As TreeNode = Me.TreeAuswertungen.GetNodeAt(selectPoint)
+            If Not Knoten Is Nothing Then Me.TreeAuswertungen.SelectedNode = Knoten
 
         Catch ex As Exception
             MsgBox(ex.Message)
